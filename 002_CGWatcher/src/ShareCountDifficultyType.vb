@@ -1,0 +1,7 @@
+''' <summary>
+''' ActualDifficulty is 0, the default when nothing is assigned.
+''' </summary>
+Friend Enum ShareCountDifficultyType
+	ActualDifficulty
+	Difficulty1
+End Enum
