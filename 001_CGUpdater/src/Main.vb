@@ -20,7 +20,7 @@ Module Main
     Friend PROGRAM As String = "CGWatcher" ' Used to track whether this is a CGWatcher or CGRemote update.
 #End Region
 
-    Public Sub Main()
+    Public Sub GetNewFile()
         Dim RemainingCommandLine As String = "" ' The command line arguments to be passed to the executable after the restart. Defaults to '-autorestart' if empty.
         Dim FilesOK As Boolean = True ' Does the list of parameters contain an executable and at least one file? Defaults to true if this is a restart.
 

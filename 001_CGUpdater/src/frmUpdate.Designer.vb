@@ -15,6 +15,9 @@ Partial Class frmUpdate
 	End Sub
 	Friend WithEvents lblTitle As System.Windows.Forms.Label
 	Friend WithEvents picIcon As System.Windows.Forms.PictureBox
+    Public WithEvents pbProgress As System.Windows.Forms.ProgressBar
+    Public WithEvents cmdCancel As System.Windows.Forms.Button
+    Public WithEvents lblStatus As System.Windows.Forms.Label
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	

@@ -1,3 +1,0 @@
-Public Class frmUpdate
-
-End Class
