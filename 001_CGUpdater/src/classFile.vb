@@ -5,14 +5,14 @@ Friend Class classFile
 	' Filename
 	Private mvarFileName As String = ""
 	''' <summary>
-	''' Reading this rewrites the stored name: a name without ":\" gets the startup folder prefixed,
-	''' and later reads keep the result because it then contains ":\".
+	''' Reading this rewrites the stored name: a name that is not a full path gets the startup folder
+	''' prefixed, and later reads keep the result because it is then a full path.
 	''' </summary>
 	Public Property FileName() As String
 		Get
 			
             ' If we have no drive in the filename, make it relative to EXE folder
-            If InStr(mvarFileName, ":\") = 0 Then mvarFileName = Application.StartupPath & "\" & mvarFileName
+            If InStr(mvarFileName, ":\") = 0 AndAlso Not IO.Path.IsPathRooted(mvarFileName) Then mvarFileName = Application.StartupPath & "\" & mvarFileName
 			FileName = mvarFileName
 			
 		End Get

@@ -112,6 +112,33 @@ Class classGPUcollection
         End Get
     End Property
 
+    ''' <summary>
+    ''' Looks a card up by its miner key such as "GPU0" (case and surrounding spaces ignored).
+    ''' Returns Nothing when there is no match.
+    ''' </summary>
+    Friend Function ItemByMiningID(ByVal id As String) As classGPU
+        For i As Integer = 0 To Count - 1
+            If String.Compare(Item(i).MiningDeviceID, Trim(id), True) = 0 Then Return Item(i)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Number of cards the running miner reports as mining.
+    ''' </summary>
+    Friend ReadOnly Property IsMiningCount As Integer
+        Get
+            Dim deviceCount As Integer = 0
+
+            For i As Integer = 0 To Count - 1
+                If Me.Item(i).IsMining Then
+                    deviceCount += 1
+                End If
+            Next
+            Return deviceCount
+        End Get
+    End Property
+
 
     ''' <summary>
     ''' Only an exact chipset match is counted. A card with any other chipset value is left out of

@@ -59,8 +59,8 @@ Partial Class frmMain
     Friend Sub UpdateConnectionCount()
         Try
             If InvokeRequired Then
-                Dim d As New UpdateConnectionCountDelegate(AddressOf cw)
-                Invoke(d, New Object() {Text})
+                Dim d As New UpdateConnectionCountDelegate(AddressOf UpdateConnectionCount)
+                Invoke(d)
             Else
                 lblConnectionCount.Text = String.Format("{0} Connections", Remote.Controller.Sockets.Count)
             End If
@@ -147,7 +147,7 @@ Partial Class frmMain
         'Load CGWATCHER SETTINGS
         SetStatus("Loading settings...")
         FixSettings()
-        LoadSettings()
+        LoadSettingsFromINIFile()
         If Monitor.AllowDisableWERUI Then
             SetStatus("Disabling WER UI...")
             Monitor.DisableWERUI()
@@ -411,7 +411,7 @@ ErrorHandler:
         ' The message names the failing step using the status label text with "..." removed, so a
         ' SetStatus call has to come before every step that can fail.
         Dim strFullMessage As String = "Load CGWatcher Error " & Err.Number & ": " & Err.Description &
-            " during " & ReplaceStr(lblStatus.Text, "...", "", 1, -1, CompareMethod.Binary) & "."
+            " during " & ReplaceStr(lblStatus.Text, "...", "", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary) & "."
         ' No message box when the miner is set to launch on startup, so an unattended start is
         ' never blocked waiting for a click.
         If Not blnLaunchMinerOnStart AndAlso Not Miner.RunAtLaunch Then
