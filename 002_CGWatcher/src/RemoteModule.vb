@@ -1,4 +1,10 @@
+Namespace CGRemote
 Module RemoteModule
+
+    ' The CGRemote server (TCP listener for remote commands).
+    Friend Remote As New classRemote
+    ' Miner executable used for remote commands ([Remote] DefaultMiner; set in LoadCGWatcher).
+    Friend DefaultMinerPath As String = ""
 
     ''' <summary>
     ''' Returns a status text for the caller. Exceptions are logged and returned as "EXCEPTION: ..."
@@ -76,3 +82,4 @@ Module RemoteModule
 
 
 End Module
+End Namespace
