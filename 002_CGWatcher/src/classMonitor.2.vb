@@ -24,7 +24,7 @@ Imports System.Globalization.CultureInfo
 Imports AMS.Profile
 
 Partial Class classMonitor
-    Friend OVERHEAT_BREAK_ON_READONLY_ACCESS As Integer
+    Friend OVERHEAT_BREAK_ON_READONLY_ACCESS As Integer = 10
     Private am As Integer
     Private at As Long
     Private aw As Integer

@@ -8,8 +8,8 @@ Partial Class classMonitor
     ''' Intensity used when a card's current intensity is not numeric, both as the first lowered
     ''' value and as the value sent when raising it back.
     ''' </summary>
-    Friend SHA256_D_INTENSITY_OVERHEAT_START As Integer
-    Friend SCRYPT_D_INTENSITY_OVERHEAT_START As Integer
+    Friend SHA256_D_INTENSITY_OVERHEAT_START As Integer = 2
+    Friend SCRYPT_D_INTENSITY_OVERHEAT_START As Integer = 10
 
 #End Region
 

@@ -10,7 +10,7 @@ Imports System.Runtime.CompilerServices
 
 Partial Friend Class classMonitor
 
-    Friend RESTART_COMPUTER_COUNTDOWN_SECONDS As Integer
+    Friend RESTART_COMPUTER_COUNTDOWN_SECONDS As Integer = 30
 
     ''' <summary>
     ''' Returns False only when a miner restart was attempted this call, and True in every other
