@@ -51,10 +51,12 @@ Friend Class collectionProfiles
     End Sub
 
     ''' <summary>
-    ''' The profile at this list position (from 0), or Nothing when there is none.
+    ''' The profile at this list position (from 0), or Nothing when there is none. Profiles read
+    ''' before InitialLoadProfiles (the settings' LastSuccessfulProfile default) load the file first.
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal index As Integer) As classProfile
         Get
+            If List.Count = 0 Then Load()
             If index < 0 OrElse index >= List.Count Then Return Nothing
             Return List.Item(index)
         End Get

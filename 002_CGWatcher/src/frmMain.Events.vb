@@ -34,35 +34,12 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Command-line switches: -s launches the miner, -m starts minimized, -p opens the profile
-    ''' manager, -profile NAME activates that profile, -port N forces the miner API port.
+    ''' The command line's only switch is -s, which launches the miner after start-up.
     ''' </summary>
     Private Sub ApplyCommandLine()
-        strActivateProfileOnLaunch = ""
-        Dim args As String() = Environment.GetCommandLineArgs()
-        Dim i As Integer = 1
-        Do While i < args.Length
-            Select Case args(i).ToLower
-                Case "-s"
-                    blnLaunchMinerOnStart = True
-                Case "-m"
-                    blnStartMinimized = True
-                Case "-p"
-                    blnShowProfileManagerOnStart = True
-                Case "-profile"
-                    If i + 1 < args.Length Then
-                        i += 1
-                        strActivateProfileOnLaunch = args(i)
-                    End If
-                Case "-port"
-                    If i + 1 < args.Length Then
-                        i += 1
-                        intOverrideAPIPortByCommand = CInteger(args(i), 0)
-                        If intOverrideAPIPortByCommand < 1 OrElse intOverrideAPIPortByCommand > 65535 Then intOverrideAPIPortByCommand = 0
-                    End If
-            End Select
-            i += 1
-        Loop
+        For Each arg As String In Environment.GetCommandLineArgs()
+            If arg.ToLower = "-s" Then blnLaunchMinerOnStart = True
+        Next
     End Sub
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown

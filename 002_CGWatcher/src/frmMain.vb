@@ -656,11 +656,10 @@ Partial Friend Class frmMain
     Private blnStartMinimized As Boolean
     Private blnLaunchMinerOnStart As Boolean
     ''' <summary>
-    ''' A String field starts as Nothing, not as an empty string. VB's = operator treats Nothing and
-    ''' "" as equal, but String.IsNullOrEmpty or .Length also see the difference, and .Length on
+    ''' Starts as an empty string, not Nothing: LoadCGWatcher reads its .Length, and .Length on
     ''' Nothing throws NullReferenceException.
     ''' </summary>
-    Private strActivateProfileOnLaunch As String
+    Private strActivateProfileOnLaunch As String = ""
     ''' <summary>
     ''' This starts as 0 until assigned. A TCP port in use lies in 1 to 65535, so any value written
     ''' here must stay in that range to be used as a port.

@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Threading
+
+''' <summary>
+''' CGWatcher started the README's way (mono, MONO_IOMAP=all, on the test run's display) in a folder of its own, with the
+''' stand-in miner beside it and the stand-in shutdown program first on the PATH.
+''' </summary>
+Public Class CGWatcherRun
+    Implements IDisposable
+
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "cgw_" & Guid.NewGuid().ToString("N"))
+    Public Proc As Process
+    Private Shared ReadOnly Root As String = FindRoot()
+
+    Private Shared Function FindRoot() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(d, "CGWatcher.sln"))
+            d = Path.GetDirectoryName(d.TrimEnd("/"c))
+        Loop
+        Return d
+    End Function
+
+    Public Sub New(Optional ByVal ini As String = Nothing)
+        Directory.CreateDirectory(Dir)
+        For Each f As String In Directory.GetFiles(Path.Combine(Root, "002_CGWatcher", "src", "bin", "Debug"))
+            File.Copy(f, Path.Combine(Dir, Path.GetFileName(f)))
+        Next
+        File.Copy(Path.Combine(Root, "stubs", "miner", "bin", "Debug", "miner"), Path.Combine(Dir, "miner"))
+        Process.Start("chmod", "+x """ & Path.Combine(Dir, "miner") & """").WaitForExit()
+        If ini IsNot Nothing Then File.WriteAllText(IniPath, ini)
+    End Sub
+
+    Public ReadOnly Property IniPath As String
+        Get
+            Return Path.Combine(Dir, "cgwatcher.ini")
+        End Get
+    End Property
+
+    Public Function FileText(ByVal name As String) As String
+        Dim p As String = Path.Combine(Dir, name)
+        If Not File.Exists(p) Then Return ""
+        Using fs As New FileStream(p, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), r As New StreamReader(fs)
+            Return r.ReadToEnd()
+        End Using
+    End Function
+
+    ''' <summary>The value of a key in cgwatcher.ini, as the program wrote it.</summary>
+    Public Function Setting(ByVal section As String, ByVal key As String) As String
+        Dim inSection As Boolean
+        For Each line As String In FileText("cgwatcher.ini").Split({vbLf}, StringSplitOptions.None)
+            line = line.Trim()
+            If line.StartsWith("[") Then
+                inSection = String.Equals(line, "[" & section & "]", StringComparison.OrdinalIgnoreCase)
+            ElseIf inSection AndAlso line.StartsWith(key & " ", StringComparison.OrdinalIgnoreCase) OrElse inSection AndAlso line.StartsWith(key & "=", StringComparison.OrdinalIgnoreCase) Then
+                Return line.Substring(line.IndexOf("="c) + 1).Trim()
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Public Sub Start(Optional ByVal args As String = "")
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Dir, "CGWatcher.exe") & """ " & args)
+        psi.UseShellExecute = False
+        psi.WorkingDirectory = Dir
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("PATH") = Path.Combine(Root, "stubs", "shutdown") & ":" & Environment.GetEnvironmentVariable("PATH")
+        Proc = Process.Start(psi)
+    End Sub
+
+    ''' <summary>Waits until a file of the run holds the text; False after the time is up.</summary>
+    Public Function WaitFor(ByVal name As String, ByVal text As String, Optional ByVal seconds As Integer = 60) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do While Now < until
+            If FileText(name).Contains(text) Then Return True
+            Thread.Sleep(250)
+        Loop
+        Return False
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            If Proc IsNot Nothing AndAlso Not Proc.HasExited Then Proc.Kill()
+            If Proc IsNot Nothing Then Proc.WaitForExit(5000)
+        Catch ex As Exception
+        End Try
+        ' A miner this run started does not outlive it.
+        For Each p As Process In Process.GetProcessesByName("miner")
+            Try
+                If File.Exists("/proc/" & p.Id & "/exe") AndAlso Path.GetDirectoryName(ReadLink(p.Id)) = Dir Then p.Kill()
+            Catch ex As Exception
+            End Try
+        Next
+        Try
+            Directory.Delete(Dir, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Shared Function ReadLink(ByVal pid As Integer) As String
+        Using p As Process = Process.Start(New ProcessStartInfo("readlink", "/proc/" & pid & "/exe") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            ReadLink = p.StandardOutput.ReadToEnd().Trim()
+            p.WaitForExit()
+        End Using
+    End Function
+End Class
