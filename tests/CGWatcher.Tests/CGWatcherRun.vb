@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Threading
+Imports System.Drawing
 
 ''' <summary>
 ''' CGWatcher started the README's way (mono, MONO_IOMAP=all, on the test run's display) in a folder of its own, with the
@@ -57,6 +58,59 @@ Public Class CGWatcherRun
         Next
         Return Nothing
     End Function
+
+    ''' <summary>profiles.dat with one profile whose miner is the stand-in beside CGWatcher, answering on this port.</summary>
+    Public Sub WriteProfile(ByVal apiPort As Integer, Optional ByVal extraArguments As String = "", Optional ByVal minerPath As String = Nothing)
+        File.WriteAllText(Path.Combine(Dir, "profiles.dat"), "[Profiles]" & vbLf & "ActiveProfileID = 1" & vbLf & "[Profile1]" & vbLf & "ID = 1" & vbLf &
+            "Name = Stand-in" & vbLf & "MinerPath = " & If(minerPath, Path.Combine(Dir, "miner")) & vbLf &
+            "Arguments = --api-port " & apiPort & " -o stratum+tcp://127.0.0.1:3333 -u worker -p x " & extraArguments & vbLf)
+    End Sub
+
+    ''' <summary>A free TCP port on this machine.</summary>
+    Public Shared Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+    End Function
+
+    ''' <summary>Runs xdotool on the main window (%1); True when xdotool succeeded.</summary>
+    Public Function OnWindow(ByVal xdotoolArgs As String) As Boolean
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", "search --sync --name ""^CGWatcher"" " & xdotoolArgs) With {.UseShellExecute = False})
+            p.WaitForExit()
+            Return p.ExitCode = 0
+        End Using
+    End Function
+
+    ''' <summary>Clicks a point of the main window (window coordinates, as on a 1280x800 display).</summary>
+    Public Sub ClickAt(ByVal x As Integer, ByVal y As Integer)
+        OnWindow("mousemove --window %1 " & x & " " & y & " click 1")
+        Thread.Sleep(500)
+    End Sub
+
+    ''' <summary>Window coordinates of the main tabs' headers.</summary>
+    Public Shared ReadOnly Tabs As New Dictionary(Of String, Point) From {
+        {"Status", New Point(40, 78)}, {"Monitor", New Point(92, 78)}, {"Devices", New Point(150, 78)}, {"Pools", New Point(200, 78)},
+        {"Report", New Point(247, 78)}, {"Remote", New Point(301, 78)}, {"Schedule", New Point(362, 78)}, {"Settings", New Point(424, 78)},
+        {"Log", New Point(471, 78)}, {"Tests", New Point(517, 78)}, {"About", New Point(561, 78)}}
+
+    Public Sub ShowTab(ByVal name As String)
+        ClickAt(Tabs(name).X, Tabs(name).Y)
+    End Sub
+
+    ''' <summary>Settings tab buttons of the miner (window coordinates).</summary>
+    Public Sub ClickMinerButton(ByVal name As String)
+        ShowTab("Settings")
+        Select Case name
+            Case "Start" : ClickAt(339, 149)
+            Case "Stop" : ClickAt(421, 149)
+            Case "Restart" : ClickAt(504, 149)
+        End Select
+    End Sub
+
+    Public Sub Screenshot(ByVal file As String)
+        Process.Start("import", "-window root """ & file & """").WaitForExit()
+    End Sub
 
     Public Sub Start(Optional ByVal args As String = "")
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Dir, "CGWatcher.exe") & """ " & args)
