@@ -52,8 +52,8 @@ Module Main
             End If
 
             ' Set the path for the executable
-            If InStr(Executable, ":\") = 0 Then
-                Executable = System.Windows.Forms.Application.StartupPath & "\" & Executable
+            If InStr(Executable, ":\") = 0 AndAlso Not IO.Path.IsPathRooted(Executable) Then
+                Executable = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, Executable)
             End If
 
             ' Parse the list of files to download and add each to the file collection

@@ -26,7 +26,7 @@ Public Class UpdaterTests
         File.WriteAllText(Path.Combine(AppDir, "b.dll"), "old b")
         File.WriteAllText(Path.Combine(AppDir, "cgwatcher.ini"), "[Settings]")
         ' The program restarted after the update: a script that records its arguments.
-        File.WriteAllText(Path.Combine(AppDir, "CGWatcher.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Path.Combine(AppDir, "restarted.txt") & """" & vbLf)
+        File.WriteAllText(Path.Combine(AppDir, "CGWatcher.exe"), "#!/bin/sh" & vbLf & "echo ""$0 $@"" > """ & Path.Combine(AppDir, "restarted.txt") & """" & vbLf)
         Process.Start("chmod", "+x """ & Path.Combine(AppDir, "CGWatcher.exe") & """").WaitForExit()
         Server.Prefixes.Add("http://127.0.0.1:" & Port & "/")
         Server.Start()
@@ -119,7 +119,7 @@ Public Class UpdaterTests
         Assert.Equal("new b.dll", AppFile("b.dll"))
         Assert.False(File.Exists(Path.Combine(AppDir, "a.txt.new")))
         Assert.Equal("[Settings]", AppFile(Path.Combine("update_backup", "cgwatcher.ini")))
-        Assert.Equal("-update", AppFile("restarted.txt").Trim())
+        Assert.Equal(Path.Combine(AppDir, "CGWatcher.exe") & " -update", AppFile("restarted.txt").Trim())
     End Sub
 
     <Fact>
