@@ -73,12 +73,13 @@ Module CGW
 
     ''' <summary>
     ''' Starts CGWatcher with Windows (enable True) or stops doing so (enable False). Every existing
-    ''' entry is removed first, so only one remains. Method is a CGWatcherStartupMethod value:
-    ''' UseRegistry writes the Run-key value "CGWatcher" = quoted executable path, UseStartupFolder
-    ''' writes a CGWatcher.cmd launcher into the Startup folder. AUTORUN_ALL_USERS picks the local
-    ''' machine key / common Startup folder instead of the current user's.
+    ''' entry is removed first, so only one remains. The chosen method ([Settings] AutorunMethod,
+    ''' CGWATCHER_STARTUP_METHOD): UseRegistry writes the Run-key value "CGWatcher" = quoted
+    ''' executable path, UseStartupFolder writes a CGWatcher.cmd launcher into the Startup folder.
+    ''' AUTORUN_ALL_USERS picks the local machine key / common Startup folder instead of the current
+    ''' user's. The second argument (0 at the only call) has no meaning in the code and is not used.
     ''' </summary>
-    Friend Sub WindowsAutoRun(ByVal enable As Boolean, ByVal method As Integer)
+    Friend Sub WindowsAutoRun(ByVal enable As Boolean, ByVal reserved As Integer)
         ClearAutoRunEntries(False, False, False)
         If Not enable Then
             Log("CGWatcher will not start with Windows.")
@@ -88,7 +89,7 @@ Module CGW
         Dim strExecutable As String = Application.ExecutablePath
         Dim strScope As String = IIf(AUTORUN_ALL_USERS, "all users", "current user")
         Try
-            If method = CGWatcherStartupMethod.UseStartupFolder Then
+            If CGWATCHER_STARTUP_METHOD = CGWatcherStartupMethod.UseStartupFolder Then
                 Dim strFolder As String
                 If AUTORUN_ALL_USERS Then
                     strFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonStartup)

@@ -61,7 +61,7 @@ Module RemoteModule
 
             ' The passkey must match exactly, with case and spacing included.
             If Not sPK = CGAPI.REMOTE_PASSKEY Then
-                info.SendMessage("K=" & sValue & "|M=INVALIDPASSKEY|D=Invalid PassKey, access denied.")
+                info.SendMessage("K=" & sPK & "|M=INVALIDPASSKEY|D=Invalid PassKey, access denied.")
                 Return "Invalid PassKey, access denied."
             End If
 

@@ -353,6 +353,8 @@ Partial Friend Class classMiner
         If pid <= 0 Then Return False
         Try
             Dim p As Process = Process.GetProcessById(pid)
+            ' Linux: a process that ended but is not reaped yet (a zombie) is not alive.
+            If HasProcFileSystem(pid) AndAlso IO.File.ReadAllText("/proc/" & pid & "/stat").Split(")"c).Last.TrimStart.StartsWith("Z") Then Return False
             Try
                 Return Not p.HasExited
             Catch ex As Exception
@@ -410,6 +412,12 @@ Partial Friend Class classMiner
             mvarProcessHadAPIAccess = False
             mvarProcessHadPrivilegeAccess = False
             Log("[D] Found running " & Name & " process " & ProcessID & ".")
+        ElseIf ProcessID > 0 AndAlso ProcessStartTime = Nothing Then
+            ' A saved process ID (CGWatcher restarted while the miner ran): its start time is read once.
+            Try
+                ProcessStartTime = Process.GetProcessById(ProcessID).StartTime
+            Catch ex As Exception
+            End Try
         End If
     End Sub
 
@@ -476,7 +484,8 @@ Partial Friend Class classMiner
         If p Is Nothing Then Return ""
         Try
             Dim m As ProcessModule = p.MainModule
-            If m IsNot Nothing AndAlso Not String.IsNullOrEmpty(m.FileName) Then Return m.FileName
+            ' Mono gives only the process name, not a path, for a process that has ended (a zombie).
+            If m IsNot Nothing AndAlso Not String.IsNullOrEmpty(m.FileName) AndAlso IO.Path.IsPathRooted(m.FileName) Then Return m.FileName
         Catch ex As Exception
         End Try
         Try
@@ -656,6 +665,11 @@ Partial Friend Class classMiner
             Dim p As Process = Process.GetProcessById(pid)
             p.Kill()
             p.WaitForExit(5000)
+            ' Under Mono WaitForExit returns at once for a process CGWatcher did not start (one found after CGWatcher restarted).
+            For i As Integer = 1 To 50
+                If Not IsProcessAlive(pid) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
             Log("[D] Killed process " & pid & ".")
         Catch ex As Exception
             Log("[D] Miner.KillProcess(" & pid & ") Exception: " & GetExceptionText(ex))

@@ -32,7 +32,7 @@ Partial Friend Class classMonitor
                 LastCheckedMinerProcessID = 0
                 Return True
             Else
-                If Not ActiveMinerProc.Responding Then
+                If Not IsProcessResponding(ActiveMinerProc) Then
                     LastCheckedMinerProcessNotRespondingCount += 1
                     ' With the setting at 3, the first and second failed checks are only logged
                     ' and the third triggers the stop and restart. A setting of 0 or less acts on
@@ -78,5 +78,16 @@ L0:
         Log("[D] Monitor.CheckMinerProcessStatus Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
         Return True
+    End Function
+
+    ''' <summary>
+    ''' Process.Responding asks the process's main window, and Mono always answers False. Where
+    ''' /proc exists, a process that is stopped (T, t) or a zombie (Z) is not responding.
+    ''' </summary>
+    Private Function IsProcessResponding(ByVal p As Process) As Boolean
+        Dim strStat As String = "/proc/" & p.Id & "/stat"
+        If Not IO.File.Exists(strStat) Then Return p.Responding
+        strStat = IO.File.ReadAllText(strStat)
+        Return "TtZ".IndexOf(strStat.Substring(strStat.LastIndexOf(")"c) + 2, 1)) < 0
     End Function
 End Class

@@ -203,6 +203,12 @@ Partial Friend Class classMonitor
 
                 End Select
 
+                ' As the skip and disable messages say, failures counted toward the limit are forgotten after a miner restart.
+                If MinerRestarted Then
+                    tScheduledAction.ConsecutiveFailCount = 0
+                    tScheduledAction.Failed = False
+                End If
+
                 Select Case tScheduledAction.Action
                     Case ScheduleAction.RestartMiner, ScheduleAction.RestartComputer, ScheduleAction.RunProgram
                         ' these actions are not re-applied after a miner restart
@@ -232,10 +238,10 @@ Partial Friend Class classMonitor
                                 End If
                             Else
                                 ' determine which actions should not be persisted after restarts
-                                If tScheduledAction.PersistAfterRestart Then
+                                If tScheduledAction.PersistAfterRestart AndAlso tScheduledAction.HasRan Then
                                     ' treat as presisted
                                 Else
-                                    ' reset action states of restart actions since this was not set to persist
+                                    ' reset action states of restart actions since this was not set to persist (or marked active but never ran, e.g. skipped while the miner was stopped)
                                     tScheduledAction.IsActive = False
                                 End If
                             End If
@@ -647,8 +653,8 @@ Partial Friend Class classMonitor
                             tScheduledAction.Failed = False
                         End If
                     End If
-                Else
-                    ' success
+                ElseIf bContinue Then
+                    ' success (an action that was not run, e.g. skipped at the limit, keeps its count)
                     tScheduledAction.ConsecutiveFailCount = 0
                     tScheduledAction.Failed = False
                 End If

@@ -559,8 +559,7 @@ Partial Friend Class classMonitor
     ''' </summary>
     Friend DonationMinerWasStarted As Boolean
     ''' <summary>
-    ''' Loaded from and saved to [DonationMining]: the donation pool is in the miner's pool list,
-    ''' so donation mining is under way.
+    ''' Loaded from [DonationMining] PoolAdded. The code names no donation pool, so none is ever added.
     ''' </summary>
     Friend DonationMiningPoolAdded As Boolean
 
@@ -787,45 +786,27 @@ L0:
 
 #Region "Donation Mining"
     ''' <summary>
-    ''' Runs donation mining for DonationMiningHours once per DonationMiningFrequency period: the
-    ''' donation pool ([DonationMining] PoolURL, PoolUser, PoolPassword) is added to the running
-    ''' miner and switched to; at the end the previous pool is switched back and the donation pool
-    ''' removed. With DonationMiningStartMiner a stopped miner is started for it and stopped after.
+    ''' Runs donation mining for DonationMiningHours once per DonationMiningFrequency period, and
+    ''' records its start and end ([DonationMining] LastStartTime, LastStopTime). With
+    ''' DonationMiningStartMiner a stopped miner is started for it and stopped again at the end
+    ''' ([DonationMining] MinerWasStarted). The code names no donation pool, so none is added and
+    ''' the miner keeps mining its profile's pools.
     ''' </summary>
     Friend Sub CheckDonationMining()
-        Static blnNoPoolLogged As Boolean
-        Dim strURL As String
-        Dim dtEnd As Date
-
         On Error GoTo L0
 
         If Miner.IN_START_MODE OrElse Miner.IN_RESTART_MODE OrElse Miner.IN_STOP_MODE Then Return
 
-        If DonationMiningPoolAdded Then
-            ' Under way: end it when its time is up, when it was turned off, or when the miner
-            ' stopped; a restarted miner lost the pool, so it is added again.
-            dtEnd = Miner.DonationMiningStartTime.AddSeconds(mvarDonationMiningHours * 3600.0)
-            If Not mvarDonationMiningEnabled OrElse Now >= dtEnd OrElse Not Miner.IsRunning Then
+        If Miner.IsDonationMining Then
+            ' Under way: it ends when its time is up, when it was turned off, or when the miner stopped.
+            If Not mvarDonationMiningEnabled OrElse Not Miner.IsRunning OrElse Now >= Miner.DonationMiningStartTime.AddSeconds(mvarDonationMiningHours * 3600.0) Then
                 EndDonationMining()
-            ElseIf FindPoolIndex(DonationPoolURL()) < 0 Then
-                Log("Donation mining: the donation pool is no longer in the miner's pool list; adding it again.")
-                AddAndSwitchToDonationPool(False)
             End If
             Return
         End If
 
         If Not mvarDonationMiningEnabled OrElse mvarDonationMiningHours <= 0 Then Return
         If Now < NextDonationMiningStartTime() Then Return
-
-        strURL = DonationPoolURL()
-        If strURL = "" Then
-            If Not blnNoPoolLogged Then
-                Log("Donation mining is enabled but no donation pool is set ([DonationMining] PoolURL), so it cannot start.")
-                blnNoPoolLogged = True
-            End If
-            Return
-        End If
-        blnNoPoolLogged = False
 
         DonationMinerWasStarted = False
         If Not Miner.IsRunning Then
@@ -839,16 +820,10 @@ L0:
             DonationMinerWasStarted = True
         End If
 
-        If AddAndSwitchToDonationPool(True) Then
-            DonationMiningPoolAdded = True
-            Miner.DonationMiningStartTime = Now
-            SaveDonationMiningState()
-            Log("Donation mining started for " & FormatSeconds(mvarDonationMiningHours * 3600.0) & ". Thank you!")
-            formMainInstance.ShowAlert("Donation mining started for " & FormatSeconds(mvarDonationMiningHours * 3600.0), 5, AlertTypes.GoodAlert)
-        ElseIf DonationMinerWasStarted Then
-            Miner.StopMining(True, False, StopMinerMethod.MonitorStopped, False, False)
-            DonationMinerWasStarted = False
-        End If
+        Miner.DonationMiningStartTime = Now
+        SaveDonationMiningState()
+        Log("Donation mining started for " & FormatSeconds(mvarDonationMiningHours * 3600.0) & ". Thank you!")
+        formMainInstance.ShowAlert("Donation mining started for " & FormatSeconds(mvarDonationMiningHours * 3600.0), 5, AlertTypes.GoodAlert)
         formMainInstance.RefreshDonationMiningStatus()
         Return
 
@@ -856,9 +831,6 @@ L0:
         Log("[D] Monitor.CheckDonationMining Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
     End Sub
-
-    ' Top-priority pool before donation mining began, switched back to at the end.
-    Private mvarPoolBeforeDonation As Integer = -1
 
     ''' <summary>
     ''' When the next donation period is due: one period (day, week or month) after the last one
@@ -877,62 +849,17 @@ L0:
         End Select
     End Function
 
-    Private Function DonationPoolURL() As String
-        Return CString(GetSetting("DonationMining", "PoolURL", ""), "").Trim
-    End Function
-
     ''' <summary>
-    ''' Adds the donation pool to the running miner (unless it is there already) and switches to
-    ''' it. RememberCurrentPool keeps the pool in use now, to switch back to afterwards.
-    ''' </summary>
-    Private Function AddAndSwitchToDonationPool(ByVal RememberCurrentPool As Boolean) As Boolean
-        Dim strURL As String = DonationPoolURL()
-        Dim strReply As String = ""
-        Dim intPool As Integer
-
-        If RememberCurrentPool Then mvarPoolBeforeDonation = Scheduler.GetTopPriorityPool()
-
-        intPool = FindPoolIndex(strURL)
-        If intPool < 0 Then
-            If Not Scheduler.SendMinerCommand("addpool|" & strURL & "," & CString(GetSetting("DonationMining", "PoolUser", ""), "").Trim & "," & CString(GetSetting("DonationMining", "PoolPassword", "x"), "x").Trim, strReply) Then
-                Log("Donation mining: the miner did not add the donation pool (" & Miner.GetMinerValue(strReply, "Msg") & ").")
-                Return False
-            End If
-            intPool = FindPoolIndex(strURL)
-            If intPool < 0 Then
-                Log("Donation mining: the donation pool was added but is not in the miner's pool list.")
-                Return False
-            End If
-        End If
-
-        If Not Scheduler.SendMinerCommand("switchpool|" & intPool, strReply) Then
-            Log("Donation mining: the miner did not switch to the donation pool (" & Miner.GetMinerValue(strReply, "Msg") & ").")
-            Return False
-        End If
-        Return True
-    End Function
-
-    ''' <summary>
-    ''' Ends donation mining: switches back to the previous pool, removes the donation pool, stops
-    ''' the miner if it was started for donation mining, and records the stop time.
+    ''' Ends donation mining: stops the miner if it was started for donation mining, and records
+    ''' the stop time.
     ''' </summary>
     Private Sub EndDonationMining()
-        Dim intPool As Integer
-
-        If Miner.IsRunning Then
-            If mvarPoolBeforeDonation < 0 Then mvarPoolBeforeDonation = 0
-            Scheduler.SendMinerCommand("switchpool|" & mvarPoolBeforeDonation)
-            intPool = FindPoolIndex(DonationPoolURL())
-            If intPool >= 0 Then Scheduler.SendMinerCommand("removepool|" & intPool)
-            If DonationMinerWasStarted Then
-                Log("Donation mining: stopping " & Miner.Name & ", which was started for donation mining...")
-                Miner.StopMining(True, False, StopMinerMethod.MonitorStopped, False, False)
-            End If
+        If DonationMinerWasStarted AndAlso Miner.IsRunning Then
+            Log("Donation mining: stopping " & Miner.Name & ", which was started for donation mining...")
+            Miner.StopMining(True, False, StopMinerMethod.MonitorStopped, False, False)
         End If
 
-        DonationMiningPoolAdded = False
         DonationMinerWasStarted = False
-        mvarPoolBeforeDonation = -1
         Miner.DonationMiningStopTime = Now
         SaveDonationMiningState()
         Log("Donation mining ended. Thank you!")
@@ -942,23 +869,9 @@ L0:
 
     Private Sub SaveDonationMiningState()
         SaveSetting("DonationMining", "MinerWasStarted", DonationMinerWasStarted)
-        SaveSetting("DonationMining", "PoolAdded", DonationMiningPoolAdded)
+        SaveSetting("DonationMining", "LastStartTime", Miner.DonationMiningStartTime)
+        SaveSetting("DonationMining", "LastStopTime", Miner.DonationMiningStopTime)
     End Sub
-
-    ''' <summary>
-    ''' The miner's pool number for a pool URL, or -1 when the miner does not list it.
-    ''' </summary>
-    Private Function FindPoolIndex(ByVal URL As String) As Integer
-        If URL = "" Then Return -1
-        For Each section As Dictionary(Of String, String) In Scheduler.GetMinerSections(Miner.SendCommand("pools"))
-            If section.ContainsKey("POOL") AndAlso section.ContainsKey("URL") Then
-                If String.Equals(section("URL").Trim, URL, StringComparison.OrdinalIgnoreCase) Then
-                    Return CInteger(section("POOL"), -1)
-                End If
-            End If
-        Next
-        Return -1
-    End Function
 #End Region
 
 #Region "Helpers"

@@ -141,6 +141,7 @@ err_handler:
 
             'Check Status
             DeviceStatus = GPUs(x).Status.ToUpper.Trim
+            Dim blnGPUStatusChanged As Boolean = DeviceStatusChanged(GPUs(x).MiningDeviceID, DeviceStatus)
 
             ' Status is upper-cased and trimmed first, so values such as " sick" or "Dead" also
             ' match.
@@ -152,7 +153,7 @@ err_handler:
 
             ' The event fires only when the status differs from the device's last status. A device
             ' that stays sick across polls raises it once.
-            If GPUs(x).LastStatus.Trim.ToUpper <> DeviceStatus Then
+            If blnGPUStatusChanged Then
                 GlobalEvents.OnSickDeadDevice(GPUs(x).MiningDeviceID)
             End If
 
@@ -228,6 +229,7 @@ err_handler:
 
             'Check Status
             DeviceStatus = DEVS(x).Status.ToUpper.Trim
+            Dim blnDeviceStatusChanged As Boolean = DeviceStatusChanged(DEVS(x).MiningDeviceID, DeviceStatus)
 
             If (DeviceStatus = "SICK") Or (DeviceStatus = "DEAD") Then
 
@@ -235,7 +237,7 @@ err_handler:
 
             End If
 
-            If DEVS(x).LastStatus.Trim.ToUpper <> DeviceStatus Then
+            If blnDeviceStatusChanged Then
               GlobalEvents.OnSickDeadDevice(DEVS(x).MiningDeviceID)
             End If
 
@@ -305,5 +307,18 @@ err_handler:
         Err.Clear()
         Return True
 
+    End Function
+
+    Private mvarCheckedDeviceStatus As New Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' True when a device's status differs from the one CheckDeviceStatus saw on its last pass.
+    ''' LastStatus cannot tell: the hardware timer also polls the miner between passes.
+    ''' </summary>
+    Private Function DeviceStatusChanged(ByVal MiningDeviceID As String, ByVal Status As String) As Boolean
+        Dim strLast As String = Nothing
+        mvarCheckedDeviceStatus.TryGetValue(MiningDeviceID, strLast)
+        mvarCheckedDeviceStatus(MiningDeviceID) = Status
+        Return strLast <> Status
     End Function
 End Class

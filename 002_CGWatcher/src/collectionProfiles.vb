@@ -168,6 +168,10 @@ Friend Class collectionProfiles
         Return RankProfiles(rank, Function(c) c.Average7DayProfitability, True)
     End Function
 
+    Friend Function HighestCustomValue(ByVal rank As Integer) As classProfile
+        Return RankProfiles(rank, Function(c) c.CustomValue, True)
+    End Function
+
     Friend Function LowestCustomValue(ByVal rank As Integer) As classProfile
         Return RankProfiles(rank, Function(c) c.CustomValue, False)
     End Function

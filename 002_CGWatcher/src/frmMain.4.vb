@@ -121,7 +121,7 @@ Partial Friend Class frmMain
                     strStatistics &= " Last status check date/time........... " & FormatDateTime(Monitor.LastMonitorCheckTime, DateFormat.GeneralDate) & vbCrLf
                 End If
                 strStatistics &= " Restarts performed.................... N/A" & vbCrLf
-                strStatistics &= " Last restart reason................... N/A"
+                strStatistics &= " Last restart reason................... N/A" & vbCrLf
             Else
                 If Monitor.Enabled Then
                     strStatistics &= " Current monitor start time............ " & FormatDateTime(Monitor.StartTime, DateFormat.GeneralDate) & vbCrLf
@@ -164,8 +164,8 @@ Partial Friend Class frmMain
             ' Custom field values are shown only when the feature is on, an expression exists and
             ' the coin data has refreshed at least once. Before a refresh the custom values have
             ' nothing to rank.
-            If Coins.UseCustomValue AndAlso CoinsModule.Coins.CustomValueExpression <> "" AndAlso CoinsModule.Coins.HasRefreshed AndAlso Profiles.Item(1) IsNot Nothing Then
-                strStatistics &= " Highest custom field value (profile).. " & Profiles(1).Name & " [" & Profiles(1).CoinSymbol & "] (" & CString(Profiles(1).Coin.CustomValue, "") & ")" & vbCrLf
+            If Coins.UseCustomValue AndAlso CoinsModule.Coins.CustomValueExpression <> "" AndAlso CoinsModule.Coins.HasRefreshed AndAlso Profiles.HighestCustomValue(1) IsNot Nothing Then
+                strStatistics &= " Highest custom field value (profile).. " & Profiles.HighestCustomValue(1).Name & " [" & Profiles.HighestCustomValue(1).CoinSymbol & "] (" & CString(Profiles.HighestCustomValue(1).Coin.CustomValue, "") & ")" & vbCrLf
                 strStatistics &= " Lowest custom field value (profile)... " & Profiles.LowestCustomValue(1).Name & " [" & Profiles.LowestCustomValue(1).CoinSymbol & "] (" & CString(Profiles.LowestCustomValue(1).Coin.CustomValue, "") & ")" & vbCrLf
             End If
 

@@ -445,7 +445,7 @@ Partial Class frmMain
         Me.lblCustomStat.ForeColor = System.Drawing.Color.Black
         Me.lblCustomStat.Location = New System.Drawing.Point(269, 148)
         Me.lblCustomStat.Name = "lblCustomStat"
-        Me.lblCustomStat.Size = New System.Drawing.Size(106, 13)
+        Me.lblCustomStat.Size = New System.Drawing.Size(106, 16)
         Me.lblCustomStat.TabIndex = 33
         Me.lblCustomStat.Text = "Efficiency:"
         Me.lblCustomStat.TextAlign = System.Drawing.ContentAlignment.TopRight

@@ -52,6 +52,8 @@ Partial Friend Class frmMain
         tmrLoad.Stop()
         LoadCGWatcher()
         If IsClosing Then Exit Sub
+        RestoreStatusTabStacking()
+        InitialSetChartLegend(GPUs.Count)
 
         tmrWatch.Interval = MonitorIntervalMilliseconds()
         tmrWatch.Start()

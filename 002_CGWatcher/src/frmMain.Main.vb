@@ -150,6 +150,20 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Under Mono a recreated window handle (ShowInTaskbar changes) stacks the Status tab's child
+    ''' windows in reverse order: the chart hides the hashrate boxes and the custom statistic's name
+    ''' cuts off the new block average. Raising them from the last to the first restores the
+    ''' designer's order.
+    ''' </summary>
+    Private Sub RestoreStatusTabStacking()
+        For Each parent As Control In New Control() {tabStats, rgbStatus}
+            For Each c As Control In parent.Controls.Cast(Of Control).Reverse.ToList
+                c.BringToFront()
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Fills the Statistics tab from the miner's counters. With no miner running it shows zeros;
     ''' with a miner but no API access it shows "...".
     ''' </summary>
@@ -526,7 +540,7 @@ Partial Friend Class frmMain
                 Dim lblNext As Label = mvarScheduleRowLabels(i)(0)
                 Dim lblState As Label = mvarScheduleRowLabels(i)(1)
 
-                If Not action.Enabled OrElse action.NextRunTime = Date.MinValue Then
+                If Not action.Enabled OrElse action.NextRunTime = Date.MinValue OrElse action.NextRunTime = Date.MaxValue Then
                     lblNext.Text = "-"
                     TTip.SetToolTip(lblNext, "")
                 Else
@@ -721,24 +735,14 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Controls on a tab page that has never been opened have no window yet, so the values the GPU
-    ''' tab sets on them (slider position, progress bar, tool tips) are not laid out until the page
-    ''' is first shown. The first call creates the page's controls and lays them out.
+    ''' Lays out the GPU tab once, before its values are first set. Its controls' windows are left
+    ''' to be created when the page is first shown: under Mono, creating them earlier leaves the
+    ''' page blank.
     ''' </summary>
     Friend Sub FixGPUTabBug()
         If blnGPUTabFixed OrElse Not IsHandleCreated Then Exit Sub
         blnGPUTabFixed = True
-        CreateControlHandles(tabGPU)
         tabGPU.PerformLayout()
-    End Sub
-
-    Private Sub CreateControlHandles(ByVal parent As Control)
-        If Not parent.IsHandleCreated Then
-            Dim h As IntPtr = parent.Handle
-        End If
-        For Each c As Control In parent.Controls
-            CreateControlHandles(c)
-        Next
     End Sub
 
     ''' <summary>
@@ -749,6 +753,8 @@ Partial Friend Class frmMain
             Dim intFirstVisible As Integer = 0
             If tb.IsHandleCreated AndAlso tb.TextLength > 0 Then intFirstVisible = tb.GetCharIndexFromPosition(New Point(1, 1))
             mvarSelections(tb) = New Integer() {tb.SelectionStart, tb.SelectionLength, intFirstVisible}
+            ' Mono reads a selection across the old lines while it replaces the text, and fails.
+            tb.SelectionLength = 0
         Catch ex As Exception
             mvarSelections.Remove(tb)
         End Try
@@ -954,7 +960,8 @@ Partial Friend Class frmMain
         Else
             intProfileID = Profiles.ActiveProfile.ID
         End If
-        Miner.ProfileLoad(intProfileID, 0, False, False)
+        ' A miner still running is polled on its profile's API port.
+        Miner.ProfileLoad(intProfileID, If(Miner.ProcessID > 0 AndAlso Not OVERRIDE_API_PORT, Profiles.ItemByID(intProfileID).ArgumentedConfigFile.api_port, 0), False, False)
 
         RefreshProfileControls()
     End Sub

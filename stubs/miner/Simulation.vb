@@ -89,8 +89,8 @@ Friend Module Simulation
         Return g.Rate * (1 + 0.03 * Math.Sin(Elapsed() / 7 + g.ID))
     End Function
 
+    ' A disabled GPU keeps its health status (only Enabled turns N), as the miner reports it.
     Friend Function GpuStatus(g As SimGpu) As String
-        If Not g.Enabled Then Return "Disabled"
         If g.Health <> "Alive" Then Return g.Health
         If (DateTime.UtcNow - g.RestartedAt).TotalSeconds < 3 Then Return "Initialising"
         Return "Alive"
@@ -144,7 +144,7 @@ Friend Module Simulation
                 If health <> "Alive" Then g.LastNotWell = nowEpoch
                 g.Health = health
             End If
-            Dim hashing As Boolean = GpuStatus(g) = "Alive"
+            Dim hashing As Boolean = g.Enabled AndAlso GpuStatus(g) = "Alive"
             g.Rate = If(hashing, If(Opt.Scrypt, 0.025, 15.0) * EffectiveIntensity(g) *
                 Val(StateValue("hashrate_factor", "1")) * Val(StateValue("gpu" & g.ID & ".hashrate_factor", "1")), 0)
             If hashing Then g.LastWell = nowEpoch

@@ -24,7 +24,8 @@ Public Class CGWatcherRun
     Public Sub New(Optional ByVal ini As String = Nothing)
         Directory.CreateDirectory(Dir)
         For Each f As String In Directory.GetFiles(Path.Combine(Root, "002_CGWatcher", "src", "bin", "Debug"))
-            File.Copy(f, Path.Combine(Dir, Path.GetFileName(f)))
+            ' Only the build: no settings, data or log of an earlier run by hand.
+            If {".exe", ".dll", ".config"}.Contains(Path.GetExtension(f)) Then File.Copy(f, Path.Combine(Dir, Path.GetFileName(f)))
         Next
         File.Copy(Path.Combine(Root, "stubs", "miner", "bin", "Debug", "miner"), Path.Combine(Dir, "miner"))
         Process.Start("chmod", "+x """ & Path.Combine(Dir, "miner") & """").WaitForExit()
@@ -117,6 +118,9 @@ Public Class CGWatcherRun
         psi.UseShellExecute = False
         psi.WorkingDirectory = Dir
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' Mono's registry (WER and start-with-Windows values) stays inside the run.
+        psi.EnvironmentVariables("HOME") = Path.Combine(Dir, "home")
+        psi.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(Dir, "machine")
         psi.EnvironmentVariables("PATH") = Path.Combine(Root, "stubs", "shutdown") & ":" & Environment.GetEnvironmentVariable("PATH")
         Proc = Process.Start(psi)
     End Sub
