@@ -643,8 +643,9 @@ Partial Friend Class classMonitor
     ''' <summary>
     ''' Seconds since the last keyboard or mouse input on the computer. Windows reports this only
     ''' through a user32 call, which this build does not make, and there is no managed way to ask
-    ''' it; so the idle time cannot be measured here and 0 is returned ("not idle"). Everything
-    ''' that waits for idle time (idle intensity, idle-based scheduled actions) then never starts.
+    ''' it; so the idle time cannot be measured here and 0 is returned ("not idle"). Idle intensity
+    ''' and EveryXMinutes scheduled actions (with a duration) then never start, while
+    ''' WhileComputerIsIdle actions, which CheckScheduledActions runs when NOT idle, run at once.
     ''' </summary>
     Friend Function GetIdleSeconds() As Long
         Return 0

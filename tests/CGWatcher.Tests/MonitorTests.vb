@@ -1,7 +1,9 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
+Imports System.Text.RegularExpressions
 Imports System.Threading
 Imports Xunit
+Imports CGWatcher
 
 ''' <summary>
 ''' The monitor cycle and its checks, each from CGWatcher's own start with the stand-in miner made to misbehave (its state
@@ -31,16 +33,13 @@ Public Class MonitorTests
         Return True
     End Function
 
-    ''' <summary>
-    ''' CGWatcher started with -s and the monitor on every 2 s (30 s start grace); the stand-in reads the state file
-    ''' miner.state of the run's folder.
-    ''' </summary>
-    Private Shared Function Start(ByVal monitorIni As String, Optional ByVal state As String = "", Optional ByVal minerArgs As String = "", Optional ByVal ini As String = "") As CGWatcherRun
+    ' CGWatcher started with -s, the monitor on every 2 s (30 s start grace); the stand-in reads miner.state beside it.
+    Private Shared Function Start(ByVal monitorIni As String, Optional ByVal state As String = "", Optional ByVal minerArgs As String = "", Optional ByVal ini As String = "", Optional ByVal args As String = "-s") As CGWatcherRun
         Dim run As New CGWatcherRun("[Settings]" & vbLf & "NoPromptOnExit=True" & vbLf & ini & "[Monitor]" & vbLf & "MonitorOn=True" & vbLf &
                                     "Interval=2" & vbLf & "AutoLaunchDelay=1" & vbLf & "RestartGracePeriod=30" & vbLf & monitorIni)
-        File.WriteAllText(Path.Combine(run.Dir, "miner.state"), state)
+        SetState(run, state)
         run.WriteProfile(CGWatcherRun.FreePort(), "--state """ & Path.Combine(run.Dir, "miner.state") & """ " & minerArgs)
-        run.Start("-s")
+        run.Start(args)
         If run.WaitFor("cgwatcher.log", "miner started successfully.") Then Return run
         Dim log As String = run.FileText("cgwatcher.log")
         run.Dispose()
@@ -59,20 +58,21 @@ Public Class MonitorTests
         Assert.True(run.WaitFor("cgwatcher.log", text, seconds), "no """ & text & """ in:" & vbLf & run.FileText("cgwatcher.log"))
     End Sub
 
-    ' Job 1: paused, the monitor holds its checks past the start grace period; resumed, the next check restarts the
-    ' miner for its low hashrate, logs the reason, and the report counts the restart.
+    ' Job 1: paused at once, the monitor holds its checks while the miner runs past its restart time (restart every
+    ' 0.01 hour, i.e. after a whole minute); resumed, the next check restarts the miner, logs the reason, and the report
+    ' counts the restart. Job 8's restart every X hours.
     <Fact>
     Public Sub Cycle_PauseHoldsChecks_ResumedCheckRestartsAndCounts()
-        Using run As CGWatcherRun = Start("HashRateRestart=True" & vbLf & "HashRateType=1" & vbLf & "HashRateCutoff=100" & vbLf & "HashRateCounter=1" & vbLf, "hashrate_factor=0.01")
+        Using run As CGWatcherRun = Start("HoursRestart=True" & vbLf & "HoursRestartValue=0.01" & vbLf)
             AssertLog(run, "Monitoring is turned on at 2 second intervals.")
             run.ShowTab("Status")
             run.ClickAt(302, 518)
             Assert.NotEmpty(Find("^CGWatcher - .*\[monitor paused\]$"))
-            Thread.Sleep(36000)
-            Assert.DoesNotContain("Total hashrate was below", run.FileText("cgwatcher.log"))
+            Thread.Sleep(64000)
+            Assert.DoesNotContain("continuously mining", run.FileText("cgwatcher.log"))
             run.ClickAt(302, 518)
-            AssertLog(run, "Total hashrate was below 100 Mh/s")
-            AssertLog(run, "Monitor check aborted after restart initiated: Low Hashrate.")
+            AssertLog(run, "has been continuously mining for", 20)
+            AssertLog(run, "Monitor check aborted after restart initiated: Regular restart.")
             run.ShowTab("Report")
             Assert.True(WaitFor(Function() Find("Restarts performed\.+ 1\b").Length > 0, 20), "report: restart not counted")
         End Using
@@ -83,10 +83,14 @@ Public Class MonitorTests
     <Fact>
     Public Sub UnresponsiveMinerProcess_KilledAndStartedAgain()
         Using run As CGWatcherRun = Start("NotRespondingRestartChecks=2" & vbLf)
+            ' A running miner responds: the first check passes, and the next ones wait out the 30 s after its start.
+            AssertLog(run, "Monitor.Check skipped due to being within 30 seconds of miner start.")
+            Assert.DoesNotContain("is not responding", run.FileText("cgwatcher.log"))
             Dim pid As Integer = MinerPids(run).Single
             Exec("kill", "-STOP " & pid)
-            AssertLog(run, "is not responding for the first consecutive check", 30)
-            AssertLog(run, "The miner's process had failed to respond for the last 2 checks, so I restarted it.", 120)
+            ' Each check of the stopped miner also waits out its API timeouts.
+            AssertLog(run, "is not responding for the first consecutive check", 90)
+            AssertLog(run, "The miner's process had failed to respond for the last 2 checks, so I restarted it.", 150)
             Assert.False(File.Exists("/proc/" & pid & "/stat"), "stopped miner still there")
             Assert.Single(MinerPids(run))
         End Using
@@ -99,6 +103,203 @@ Public Class MonitorTests
         Using run As CGWatcherRun = Start("", "gpu1.hashrate_factor=0", "--temp-target 70,72")
             AssertLog(run, "GPU1 was restarted after its temperature returned to below temp-target of 72°C", 30)
             Assert.DoesNotContain("GPU0 was restarted", run.FileText("cgwatcher.log"))
+        End Using
+    End Sub
+
+    ' Job 4: the miner stops answering its API (noapi) after CGWatcher had access; past the grace period it is restarted.
+    <Fact>
+    Public Sub ApiAccessLost_MinerRestarted()
+        Using run As CGWatcherRun = Start("PrivilegeLoss=True" & vbLf)
+            Dim pid As Integer = MinerPids(run).Single
+            SetState(run, "noapi=1")
+            AssertLog(run, "I lost API access to a process in which I had it (PID: " & pid & "). Attempting to restart miner...")
+            Assert.True(WaitFor(Function() Not MinerPids(run).Contains(pid), 20))
+        End Using
+    End Sub
+
+    Private Shared Function RequestsLog() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(d, "CGWatcher.sln"))
+            d = Path.GetDirectoryName(d.TrimEnd("/"c))
+        Loop
+        Return Path.Combine(d, "stubs", "shutdown", "requests.log")
+    End Function
+
+    Private Shared Function RequestsSince(ByVal length As Long) As String
+        If Not File.Exists(RequestsLog()) Then Return ""
+        Return File.ReadAllText(RequestsLog()).Substring(CInt(length))
+    End Function
+
+    ' Jobs 5 and 10: the hashrate stays under the cutoff (100 Mh/s) past the grace period and the setting restarts the
+    ' computer: frmShutdown counts down 10 s with its message, then Windows' restart program (the stand-in) is asked.
+    <Fact>
+    Public Sub LowHashrate_ComputerRestartCountsDownThenAsksShutdown()
+        Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
+        Using run As CGWatcherRun = Start("HashRateRestart=True" & vbLf & "HashRateType=1" & vbLf & "HashRateCutoff=100" & vbLf &
+                                          "HashRateCounter=2" & vbLf & "HashrateCutoffRestartType=1" & vbLf, "hashrate_factor=0.01")
+            AssertLog(run, "but am inside the miner's startup grace period", 20)
+            AssertLog(run, "Total hashrate was below 100 Mh/s (")
+            AssertLog(run, "Preparing to perform computer restart in 10 seconds...", 5)
+            Assert.True(WaitFor(Function() Find("^Your computer will be restarted in: +[0-9]+ seconds\.$").Length > 0, 5), "no countdown")
+            Assert.NotEmpty(Find("^Total hashrate was below 100 Mh/s .* for at least 4 seconds\.\.\.\.$"))
+            Assert.DoesNotContain("shutdown", RequestsSince(before))
+            AssertLog(run, "Attempting to restart computer, initiated Total hashrate", 15)
+            Assert.True(WaitFor(Function() RequestsSince(before).Contains("shutdown /r /t 0 /c Total hashrate was below 100 Mh/s ("), 5), RequestsSince(before))
+            Assert.Contains(" /f", RequestsSince(before))
+        End Using
+    End Sub
+
+    ' Job 10: a dead GPU with the computer-restart setting shows the 30 s countdown; Cancel hides it, no restart is
+    ' asked, monitoring resumes and the miner is restarted instead.
+    <Fact>
+    Public Sub ComputerRestartCanceled_MinerRestartedInstead()
+        Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
+        Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "SickDeadGPURestartType=1" & vbLf, "gpu1=dead")
+            AssertLog(run, "Preparing to perform computer restart in 30 seconds...")
+            Assert.True(WaitFor(Function() Find("^&Cancel$").Length > 0, 5))
+            Exec("xdotool", "mousemove --window " & Find("^&Cancel$")(0) & " 10 10 click 1")
+            AssertLog(run, "Restart canceled by user.", 5)
+            AssertLog(run, "User canceled computer restart; restarting miner to resolve DEAD GPU1 issue...", 5)
+            AssertLog(run, "Monitor check aborted after restart initiated: Sick or dead device.", 30)
+            Assert.DoesNotContain("shutdown", RequestsSince(before))
+        End Using
+    End Sub
+
+    ' Job 6: no share accepted (hashrate 0) for CheckShareCountMinutes (0.5) past the grace period restarts the miner.
+    <Fact>
+    Public Sub ShareCountStalled_MinerRestarted()
+        Using run As CGWatcherRun = Start("CheckShareCount=True" & vbLf & "CheckShareCountMinutes=0.5" & vbLf, "hashrate_factor=0")
+            AssertLog(run, "Accepted shares have not changed for ")
+            AssertLog(run, "Monitor check aborted after restart initiated: No share count change.", 30)
+        End Using
+    End Sub
+
+    ' Job 7: a GPU turning sick raises the Device_SickOrDead event once, and past the grace period restarts the miner.
+    <Fact>
+    Public Sub SickGpu_EventRaisedOnce_MinerRestarted()
+        Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf)
+            AssertLog(run, "Monitoring is turned on")
+            SetState(run, "gpu1=sick")
+            AssertLog(run, "GPU1 (Simulated GPU 1) is SICK! Attempting to restart miner...")
+            AssertLog(run, "Monitor check aborted after restart initiated: Sick or dead device.", 30)
+            Assert.Single(Regex.Matches(run.FileText("cgwatcher.log"), "Event Device_SickOrDead raised by GPU1\."))
+        End Using
+    End Sub
+
+    ' Job 8: a miner closed outside CGWatcher is started again when EnsureStaysRunning is set.
+    <Fact>
+    Public Sub MinerClosedOutside_StartedAgain()
+        Using run As CGWatcherRun = Start("EnsureStaysRunning=True" & vbLf)
+            AssertLog(run, "Monitoring is turned on")
+            Dim pid As Integer = MinerPids(run).Single
+            Exec("kill", "-9 " & pid)
+            AssertLog(run, "The miner is closed outside of CGWatcher and you've requested for me to ensure it stays running. Attempting to start...", 30)
+            Assert.True(WaitFor(Function() MinerPids(run).Length = 1 AndAlso MinerPids(run)(0) <> pid, 20))
+        End Using
+    End Sub
+
+    ' Job 9: enabled donation mining that is due starts the stopped miner (StartMiner), runs for Duration (0.005 h =
+    ' 18 s) and stops it again; start and stop times are saved. No pool is added: the code names none.
+    <Fact>
+    Public Sub DonationMining_StartsMinerForItsDurationThenStops()
+        Using run As CGWatcherRun = Start("", ini:="[DonationMining]" & vbLf & "Enabled=True" & vbLf & "Duration=0.005" & vbLf & "StartMiner=True" & vbLf, args:="")
+            AssertLog(run, "Donation mining started for 18 seconds. Thank you!", 10)
+            run.ShowTab("Schedule")
+            Assert.True(WaitFor(Function() Find("^Donation mining in progress \(").Length > 0, 10), "status label")
+            AssertLog(run, "Donation mining ended. Thank you!")
+            Assert.True(WaitFor(Function() MinerPids(run).Length = 0, 20), "miner left running")
+            Assert.Equal("False", run.Setting("DonationMining", "MinerWasStarted"))
+            Assert.True(CDate(run.Setting("DonationMining", "LastStopTime")) > CDate(run.Setting("DonationMining", "LastStartTime")))
+            Assert.DoesNotContain("addpool", run.FileText("cgwatcher.log"))
+            Assert.NotEmpty(Find("^Donation mining last ended "))
+        End Using
+    End Sub
+
+    ' Job 11: the Windows error dialog value (Mono's registry under HOME) is set to 1 at start-up and put back when
+    ' CGWatcher closes.
+    <Fact>
+    Public Sub WindowsErrorDialogs_DisabledAtStart_RestoredOnClose()
+        Dim oldHome As String = Environment.GetEnvironmentVariable("HOME")
+        Using run As New CGWatcherRun("[Settings]" & vbLf & "NoPromptOnExit=True" & vbLf)
+            Dim values As String = Path.Combine(run.Dir, "home/.mono/registry/CurrentUser/software/microsoft/windows/windows error reporting/values.xml")
+            Directory.CreateDirectory(Path.GetDirectoryName(values))
+            File.WriteAllText(values, "<values>" & vbLf & "<value name=""DontShowUI""" & vbLf & "type=""int"">0</value>" & vbLf & "</values>" & vbLf)
+            Try
+                Environment.SetEnvironmentVariable("HOME", Path.Combine(run.Dir, "home"))
+                run.Start()
+            Finally
+                Environment.SetEnvironmentVariable("HOME", oldHome)
+            End Try
+            Assert.True(run.WaitFor("cgwatcher.log", "Active profile is"), run.FileText("cgwatcher.log"))
+            Assert.Contains("WER DontShowUI value exists (0) and was set to 1 (disabled).", run.FileText("cgwatcher.log"))
+            Assert.True(WaitFor(Function() File.ReadAllText(values).Contains(">1</value>"), 15), File.ReadAllText(values))
+            Assert.Equal("0", run.Setting("CGWatcher", "WERUIDefault"))
+            CloseWindow(Find("^CGWatcher - ")(0))
+            Assert.True(run.Proc.WaitForExit(20000), "CGWatcher did not close")
+            Assert.Contains("WER DontShowUI value was restored to 0.", run.FileText("cgwatcher.log"))
+            Assert.Contains(">0</value>", File.ReadAllText(values))
+        End Using
+    End Sub
+
+    ' Job 3, the rule for a card CGWatcher protects (an AMD card; its limits are the miner's defaults 75/85/95): above
+    ' temp-overheat for the wait its intensity steps down by one, below the SHA256 floor of -10 the card is disabled;
+    ' back in range for the wait it is enabled and its intensity raised to the original; above temp-cutoff it is
+    ' disabled at once. The other card, left to the miner, is not touched.
+    <Fact>
+    Public Sub Overheat_CGWatcherProtectedCard_StepsDownDisablesRestoresAndCutsOff()
+        Using run As New CGWatcherRun()
+            Dim port As Integer = CGWatcherRun.FreePort()
+            Dim state As String = Path.Combine(run.Dir, "miner.state")
+            Using miner As Process = Process.Start(New ProcessStartInfo(Path.Combine(run.Dir, "miner"), "--api-port " & port & " --state """ & state & """ -I -9") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Try
+                    ' The checks report through the main window's alerts; with notifications hidden no window is needed.
+                    CGW.HIDE_NOTIFICATIONS = True
+                    If CGW.formMainInstance Is Nothing Then CGW.formMainInstance = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
+                    MinerModule.Miner.SkipLogEvent = True
+                    MinerModule.Miner.rpcIPAddress = "127.0.0.1"
+                    MinerModule.Miner.rpcPort = port
+                    MinerModule.Miner.ProcessID = miner.Id
+                    MinerModule.Miner.ArgumentedConfigFile = New classConfigFile
+                    Assert.True(WaitFor(Function()
+                                            MinerModule.Miner.RunPrivilegedCommand()
+                                            Return MinerModule.Miner.HasFullAPIAccess
+                                        End Function, 10))
+                    GPUs.Clear()
+                    Dim gpu As Func(Of Integer, classGPU) = Function(id)
+                                                                Hardware.HardwareModule.UpdateMinerDevicesGPU(False)
+                                                                Return GPUs.ItemByID(id)
+                                                            End Function
+                    gpu(0).ChipSet = classGPU.GPUChipset.AMD
+                    ' Each check at a temperature: the first one starts the card's timer, the second acts as if the
+                    ' wait (30 s overheat, 60 s back in range) had passed.
+                    Dim check As Action(Of String) = Sub(temps)
+                                                         File.WriteAllText(state, temps)
+                                                         gpu(0)
+                                                         Monitor.CheckGPUTemperatures()
+                                                         Dim g As classGPU = GPUs.ItemByID(0)
+                                                         If g.TempOverheatStartTime <> Nothing Then g.TempOverheatStartTime = Now.AddSeconds(-31)
+                                                         If g.TempTargetStartTime <> Nothing Then g.TempTargetStartTime = Now.AddSeconds(-61)
+                                                         Monitor.CheckGPUTemperatures()
+                                                     End Sub
+                    check("gpu0.temp=90")
+                    Assert.Equal("-10", gpu(0).Intensity)
+                    check("gpu0.temp=90")
+                    Assert.False(gpu(0).Enabled)
+                    check("gpu0.temp=60")
+                    Assert.True(gpu(0).Enabled)
+                    Assert.Equal("-9", gpu(0).Intensity)
+                    Assert.False(gpu(0).IntensityLowered)
+                    File.WriteAllText(state, "gpu0.temp=99" & vbLf & "gpu1.temp=99")
+                    gpu(0)
+                    Assert.Equal(1, Monitor.CheckGPUTemperatures())
+                    Assert.False(gpu(0).Enabled)
+                    Assert.True(gpu(1).Enabled)
+                Finally
+                    MinerModule.Miner.ProcessID = 0
+                    GPUs.Clear()
+                    miner.Kill()
+                End Try
+            End Using
         End Using
     End Sub
 
