@@ -174,6 +174,8 @@ Public Class OutputRemoteTests
                 If alerts.Length = 1 Then
                     Dim m As Match = Regex.Match(alerts(0), "Position: (\d+),(\d+)")
                     colour = Regex.Match(Exec("import", "-window root -crop 1x1+" & (CInt(m.Groups(1).Value) + 4) & "+" & (CInt(m.Groups(2).Value) + 4) & " -depth 8 txt:-"), "#[0-9A-F]{6}").Value
+                    ' A window mapped but not painted yet reads black.
+                    If colour = "#000000" Then colour = ""
                 End If
                 If seen.Count = 0 OrElse seen.Last.Value <> colour Then seen.Add(New KeyValuePair(Of Date, String)(Now, colour))
                 ' Done when the second alert has closed, or (hidden) a few seconds after the failed start.
