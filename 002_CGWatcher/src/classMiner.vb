@@ -733,7 +733,8 @@ Partial Friend Class classMiner
 
             SetStatus("")
             formMainInstance.UpdateMinerStatus()
-            formMainInstance.RefreshUI(True)
+            ' The new process's data (its pools among them) is read before the window shows it.
+            formMainInstance.RefreshMinerData(True)
 
             ' Aborted is reported only when the start did not succeed; a cancel after success
             ' still returns Success.

@@ -297,7 +297,7 @@ Partial Friend Class classMonitor
                                 ScheduleActionFailReason = "Computer is not in idle mode."
                             End If
                         Case ScheduleFrequency.WhileComputerIsIdle
-                            If Not IsComputerIdleActual Then
+                            If IsComputerIdleActual Then
                                 If tScheduledAction.IsActive = False Then
                                     bContinue = True
                                     tScheduledAction.IsActive = True
@@ -305,10 +305,10 @@ Partial Friend Class classMonitor
                                     tScheduledAction.IsActive = True
                                 End If
                             Else
-                                ' the computer is idle, so do not start the action
+                                ' the computer is not idle, so do not start the action
                                 bContinue = False
                                 tScheduledAction.IsActive = False
-                                ScheduleActionFailReason = "Computer is in idle mode."
+                                ScheduleActionFailReason = "Computer is not in idle mode."
                             End If
                         Case ScheduleFrequency.WhileTargetProgramIsRunning
                             If IsProgramRunning(tScheduledAction.FrequencyOption) Then

@@ -641,14 +641,15 @@ Partial Friend Class classMonitor
 
 #Region "Idle"
     ''' <summary>
-    ''' Seconds since the last keyboard or mouse input on the computer. Windows reports this only
-    ''' through a user32 call, which this build does not make, and there is no managed way to ask
-    ''' it; so the idle time cannot be measured here and 0 is returned ("not idle"). Idle intensity
-    ''' and EveryXMinutes scheduled actions (with a duration) then never start, while
-    ''' WhileComputerIsIdle actions, which CheckScheduledActions runs when NOT idle, run at once.
+    ''' Seconds since the last keyboard or mouse input on the computer, from GetLastInputInfo; 0
+    ''' when it cannot be asked.
     ''' </summary>
     Friend Function GetIdleSeconds() As Long
-        Return 0
+        Dim lii As New LASTINPUTINFO
+        lii.cbSize = Runtime.InteropServices.Marshal.SizeOf(lii)
+        If Not GetLastInputInfo(lii) Then Return 0
+        ' Both are tick counts in milliseconds that wrap around together.
+        Return ((CLng(Environment.TickCount) - lii.dwTime) And &HFFFFFFFFL) \ 1000
     End Function
 
     ''' <summary>

@@ -130,7 +130,7 @@ Friend Class classSchedule
     ''' </summary>
     Friend ReadOnly Property TriggerEvent As ScheduleEvent
         Get
-            Return ParseEnum(Of ScheduleEvent)(mvarFrequencyOption, ScheduleEvent.Event_Unknown)
+            Return ParseEnum(Of ScheduleEvent)(mvarFrequencyOption, ScheduleEvent.Event_Unknown).GetValueOrDefault(ScheduleEvent.Event_Unknown)
         End Get
     End Property
 
@@ -540,6 +540,7 @@ Friend Class classSchedule
             Report(False, "unable to activate profile '" & ProfileName(NewProfileID) & "'.")
             Return Scheduler.SchedulerActionResult.Failed
         End If
+        CGW.formMainInstance.RefreshProfileControls()
         If Not Miner.IsRunning Then
             Report(True, Verb & " profile '" & ProfileName(NewProfileID) & "'; it applies when " & Miner.Name & " starts.")
             Return Scheduler.SchedulerActionResult.Success
@@ -856,8 +857,15 @@ Friend Class classSchedule
         s.mvarOrder = Order
         s.mvarID = CInteger(KeyValue(keys, "ID"), -1)
         s.mvarEnabled = CBoolean(KeyValue(keys, "Enabled", "True"), True)
-        s.mvarAction = ParseEnum(Of ScheduleAction)(KeyValue(keys, "Action"), ScheduleAction.StartMiner)
-        s.mvarFrequency = ParseEnum(Of ScheduleFrequency)(KeyValue(keys, "Frequency"), ScheduleFrequency.None)
+        Dim action As ScheduleAction? = ParseEnum(Of ScheduleAction)(KeyValue(keys, "Action"), ScheduleAction.StartMiner)
+        Dim frequency As ScheduleFrequency? = ParseEnum(Of ScheduleFrequency)(KeyValue(keys, "Frequency"), ScheduleFrequency.None)
+        If Not action.HasValue OrElse Not frequency.HasValue Then
+            strValue = If(action.HasValue, "frequency '" & KeyValue(keys, "Frequency"), "action '" & KeyValue(keys, "Action"))
+            Log("Scheduler: ignored scheduled action " & section.SectionName & ": unknown " & strValue & "'.")
+            Return Nothing
+        End If
+        s.mvarAction = action.Value
+        s.mvarFrequency = frequency.Value
         If Not Double.TryParse(KeyValue(keys, "FrequencyDuration", "0"), NumberStyles.Float, CultureInfo.InvariantCulture, s.mvarFrequencyDuration) Then s.mvarFrequencyDuration = 0
         s.mvarFrequencyOption = KeyValue(keys, "FrequencyOption")
         s.mvarDays = KeyValue(keys, "Days")
@@ -921,11 +929,14 @@ Friend Class classSchedule
         Return DefaultValue
     End Function
 
-    Private Shared Function ParseEnum(Of T As Structure)(ByVal Text As String, ByVal DefaultValue As T) As T
+    ''' <summary>
+    ''' The member a name or number gives, DefaultValue for an empty text, Nothing for an unknown one.
+    ''' </summary>
+    Private Shared Function ParseEnum(Of T As Structure)(ByVal Text As String, ByVal DefaultValue As T) As T?
         Dim value As T = DefaultValue
         If Text Is Nothing OrElse Text.Trim = "" Then Return DefaultValue
-        If [Enum].TryParse(Of T)(Text.Trim, True, value) Then Return value
-        Return DefaultValue
+        If [Enum].TryParse(Of T)(Text.Trim, True, value) AndAlso [Enum].IsDefined(GetType(T), value) Then Return value
+        Return Nothing
     End Function
 
     ''' <summary>

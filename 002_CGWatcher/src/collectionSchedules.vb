@@ -41,6 +41,7 @@ Friend Class collectionSchedules
             Dim intOrder As Integer = 0
             For Each section As SectionData In data.Sections
                 Dim s As classSchedule = classSchedule.FromIni(section, intOrder)
+                If s Is Nothing Then Continue For
                 If s.ID < 0 OrElse IndexOfID(s.ID) >= 0 Then s.SetID(NextFreeID())
                 List.Add(s)
                 intOrder += 1

@@ -39,8 +39,10 @@ Friend Class frmAlert
         End Select
         picIcon.Image = icoAlert.ToBitmap
 
-        ' The window is as tall as the wrapped message needs.
-        Dim intMessageHeight As Integer = lblMessage.GetPreferredSize(New Size(lblMessage.MaximumSize.Width, 0)).Height
+        ' The message wraps to the label's greatest width, and the window is as tall as it needs.
+        Dim intMessageHeight As Integer = TextRenderer.MeasureText(message, lblMessage.Font, New Size(lblMessage.MaximumSize.Width, 0), TextFormatFlags.WordBreak).Height
+        lblMessage.AutoSize = False
+        lblMessage.Size = New Size(lblMessage.MaximumSize.Width, intMessageHeight)
         ClientSize = New Size(ClientSize.Width, Math.Max(56, lblMessage.Top + intMessageHeight + 14))
 
         tmrClose.Interval = Math.Max(seconds, 1) * 1000

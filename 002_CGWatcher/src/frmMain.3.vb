@@ -214,6 +214,7 @@ Partial Class frmMain
             If Profiles.ItemByName(strActivateProfileOnLaunch) IsNot Nothing Then
                 If Profiles.Activate(Profiles.ItemByName(strActivateProfileOnLaunch).ID) Then
                     Log("""" & strActivateProfileOnLaunch & """ profile activated.")
+                    RefreshProfileControls()
                 Else
                     Log("Failed to activate """ & strActivateProfileOnLaunch & """ profile.")
                 End If

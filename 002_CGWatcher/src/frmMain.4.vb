@@ -587,13 +587,13 @@ Partial Friend Class frmMain
                         strFPGAs &= "   -device path......................... " & .DevicePath & vbCrLf
                         strFPGAs &= "   -info................................ " & vbCrLf & .GetInfo & vbCrLf
                         intCustomFpgas += 1
-                    ElseIf (.Customized = False AndAlso .DeviceType = DeviceTypes.FPGADevice) OrElse (.Customized = True AndAlso .CustomDeviceType = DeviceTypes.FPGADevice) Then
+                    ElseIf (.Customized = False AndAlso .DeviceType = DeviceTypes.ASICDevice) OrElse (.Customized = True AndAlso .CustomDeviceType = DeviceTypes.ASICDevice) Then
                         If intNonCustomFpgas < 10 Then
                             strPreInsert = "."
                         Else
                             strPreInsert = ""
                         End If
-                        strFPGAs2 &= "  FPGA" & intGPUindex & "................................" & strPreInsert & " " & .FullName & vbCrLf
+                        strFPGAs2 &= "  ASIC" & intGPUindex & "................................" & strPreInsert & " " & .FullName & vbCrLf
                         strFPGAs2 &= "   -miner ID............................ " & .MiningDeviceID & vbCrLf
                         strFPGAs2 &= "   -status.............................. " & .Status & vbCrLf
                         strFPGAs2 &= "   -hashrate............................ " & .MHScurrentString & vbCrLf
@@ -608,9 +608,6 @@ Partial Friend Class frmMain
                         intNonCustomFpgas += 1
                     End If
                 End With
-
-
-                strHardwareSection &= "  FPGA" & intGPUindex & ".............................." & strPreInsert & " "
             Next 'end of FPGA loop
             ' The FPGA entries collected in strFPGAs are listed under the FPGA count, and those in
             ' strFPGAs2 under the ASIC count.

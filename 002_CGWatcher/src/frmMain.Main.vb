@@ -969,7 +969,7 @@ Partial Friend Class frmMain
     ''' <summary>
     ''' Fills the profile list and the active profile's details on the Settings tab.
     ''' </summary>
-    Private Sub RefreshProfileControls()
+    Friend Sub RefreshProfileControls()
         Dim profActive As classProfile = Profiles.ActiveProfile
         If profActive Is Nothing Then Exit Sub
 

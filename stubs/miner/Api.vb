@@ -115,17 +115,19 @@ Friend Module Api
         Select Case cmd
             Case "privileged" : Return Answer("S", 46, "Privileged access OK")
             Case "version" : Return Answer("S", 22, "Miner versions", "VERSION", {Sec("VERSION", "Miner", MINER_VERSION, "API", API_VERSION)})
-            Case "config" : Return Answer("S", 33, "Miner config", "CONFIG", {Sec("CONFIG", "GPU Count", Gpus.Count, "PGA Count", 0, "ASC Count", 0,
-                "Pool Count", Pools.Count, "ADL", "N", "ADL in use", "N", "Strategy", "Failover", "Log Interval", 5, "Device Code", "GPU ",
+            Case "config" : Return Answer("S", 33, "Miner config", "CONFIG", {Sec("CONFIG", "GPU Count", Gpus.Count, "PGA Count", Opt.PgaCount,
+                "ASC Count", Opt.AscCount, "Pool Count", Pools.Count, "ADL", "N", "ADL in use", "N", "Strategy", "Failover", "Log Interval", 5, "Device Code", "GPU ICA BAS",
                 "OS", If(Path.DirectorySeparatorChar = "\"c, "Windows", "Linux"), "Failover-Only", False, "ScanTime", 60, "Queue", 1,
                 "Expiry", 120, "Hotplug", 0)})
             Case "summary" : Return Answer("S", 11, "Summary", "SUMMARY", {SummarySection()})
-            Case "devs" : Return Answer("S", 9, Gpus.Count & " GPU(s)", "DEVS", Gpus.ConvertAll(AddressOf GpuSection))
+            Case "devs" : Return Answer("S", 9, Gpus.Count & " GPU(s) - " & Opt.PgaCount & " PGA(s) - " & Opt.AscCount & " ASC(s)", "DEVS",
+                Gpus.ConvertAll(AddressOf GpuSection).Concat(Usbs.ConvertAll(AddressOf UsbSection)))
             Case "gpu" : Return Answer("S", 17, "GPU" & g.ID, "GPU", {GpuSection(g)})
             Case "gpucount" : Return Answer("S", 20, "GPU count", "GPUS", {Sec("GPUS", "Count", Gpus.Count)})
-            Case "devdetails" : Return Answer("S", 69, "Device Details", "DEVDETAILS", Gpus.ConvertAll(Function(x) Sec(Nothing, "DEVDETAILS", x.ID,
-                "Name", "GPU", "ID", x.ID, "Driver", "opencl", "Kernel", If(Opt.Scrypt, "scrypt", "sha256"), "Model", "Simulated GPU " & x.ID, "Device Path", "")))
-            Case "notify" : Return Answer("S", 60, "Notify", "NOTIFY", Gpus.ConvertAll(Function(x) Sec(Nothing, "NOTIFY", x.ID, "Name", "GPU",
+            Case "devdetails" : Return Answer("S", 69, "Device Details", "DEVDETAILS", Devices().Select(Function(x, i) Sec(Nothing, "DEVDETAILS", i,
+                "Name", x.DriverName, "ID", x.ID, "Driver", x.Driver, "Kernel", If(x.Kind <> "GPU", "", If(Opt.Scrypt, "scrypt", "sha256")),
+                "Model", x.Model, "Device Path", If(x.Kind = "GPU", "", "1:" & (Usbs.IndexOf(x) + 5)))))
+            Case "notify" : Return Answer("S", 60, "Notify", "NOTIFY", Devices().Select(Function(x, i) Sec(Nothing, "NOTIFY", i, "Name", x.DriverName,
                 "ID", x.ID, "Last Well", x.LastWell, "Last Not Well", x.LastNotWell, "Reason Not Well", x.Reason, "*Thread Fail Init", 0,
                 "*Thread Zero Hash", 0, "*Thread Fail Queue", 0, "*Dev Sick Idle 60s", x.SickCount, "*Dev Dead Idle 600s", x.DeadCount,
                 "*Dev Nostart", 0, "*Dev Over Heat", x.OverheatCount, "*Dev Thermal Cutoff", x.CutoffCount, "*Dev Comms Error", 0, "*Dev Throttle", 0)))
@@ -190,7 +192,7 @@ Friend Module Api
 
     Private Function SummarySection() As Section
         Dim el As Double = Elapsed(), mh As Double, mh5 As Double, acc As Long, rej As Long, d1 As Double, dacc As Double, drej As Double, works As Double
-        For Each g As SimGpu In Gpus
+        For Each g As SimGpu In Devices()
             mh += g.TotalMH : mh5 += Rate5s(g) : acc += g.Accepted : rej += g.Rejected
             d1 += g.Diff1Work : dacc += g.DiffAccepted : drej += g.DiffRejected
         Next
@@ -199,7 +201,7 @@ Friend Module Api
         Next
         Dim blocks As Long = CLng(Math.Floor(el / If(Opt.Scrypt, 150, 600))) + 1
         Return Sec("SUMMARY", "Elapsed", CLng(el), "MHS av", mh / el, "MHS 5s", mh5, "Found Blocks", 0, "Getworks", CLng(Math.Floor(works)),
-            "Accepted", acc, "Rejected", rej, "Hardware Errors", 0, "Utility", acc / el * 60, "Discarded", (blocks - 1) * Gpus.Count,
+            "Accepted", acc, "Rejected", rej, "Hardware Errors", 0, "Utility", acc / el * 60, "Discarded", (blocks - 1) * Devices().Count,
             "Stale", 0, "Get Failures", 0, "Local Work", CLng(Math.Floor(d1)), "Remote Failures", 0, "Network Blocks", blocks,
             "Total MH", mh, "Work Utility", d1 / el * 60, "Difficulty Accepted", dacc, "Difficulty Rejected", drej, "Difficulty Stale", 0.0,
             "Best Share", CLng(BestShare), "Device Hardware%", 0.0, "Device Rejected%", Percent(drej, d1),
@@ -219,6 +221,18 @@ Friend Module Api
             "Device Elapsed", CLng(el))
     End Function
 
+    ' devs section of a USB ASIC (ASC=i) or FPGA (PGA=i): Name/ID are its driver and driver id.
+    Private Function UsbSection(d As SimGpu) As Section
+        Dim el As Double = Elapsed()
+        Return Sec(Nothing, d.Kind, d.ID, "Name", d.DriverName, "ID", d.ID, "Enabled", If(d.Enabled, "Y", "N"), "Status", GpuStatus(d),
+            "Temperature", d.Temp, "MHS av", d.TotalMH / el, "MHS 5s", Rate5s(d), "Accepted", d.Accepted, "Rejected", d.Rejected,
+            "Hardware Errors", 0, "Utility", d.Accepted / el * 60, "Last Share Pool", d.LastSharePool, "Last Share Time", d.LastShareTime,
+            "Total MH", d.TotalMH, "Diff1 Work", CLng(Math.Floor(d.Diff1Work)), "Difficulty Accepted", d.DiffAccepted,
+            "Difficulty Rejected", d.DiffRejected, "Last Share Difficulty", d.LastShareDiff, "No Device", False,
+            "Last Valid Work", d.LastValidWork, "Device Hardware%", 0.0, "Device Rejected%", Percent(d.DiffRejected, d.Diff1Work),
+            "Device Elapsed", CLng(el))
+    End Function
+
     Private Function PoolSection(p As SimPool) As Section
         Dim i As Integer = Pools.IndexOf(p), stratum As Boolean = p.Url.StartsWith("stratum", StringComparison.OrdinalIgnoreCase)
         Dim active As Boolean = p Is CurrentPool()
@@ -232,11 +246,15 @@ Friend Module Api
             "Best Share", CLng(p.BestShare), "Pool Rejected%", Percent(p.DiffRejected, p.DiffAccepted + p.DiffRejected), "Pool Stale%", 0.0)
     End Function
 
-    ' GPU entries, then one per pool with the network counts its work and shares give.
+    ' Device entries (ID=GPU0, BAS0, ICA0...; USB ones with their driver's values), then one per pool
+    ' with the network counts its work and shares give.
     Private Function StatsSections() As List(Of Section)
         Dim list As New List(Of Section), el As Long = CLng(Elapsed())
-        For Each g As SimGpu In Gpus
-            list.Add(Sec(Nothing, "STATS", list.Count, "ID", "GPU" & g.ID, "Elapsed", el, "Calls", 0, "Wait", 0.0, "Max", 0.0, "Min", 0.0))
+        For Each g As SimGpu In Devices()
+            Dim s As Section = Sec(Nothing, "STATS", list.Count, "ID", g.DriverName & g.ID, "Elapsed", el, "Calls", 0, "Wait", 0.0, "Max", 0.0, "Min", 0.0)
+            If g.Kind <> "GPU" Then s.Fields.AddRange(Sec(Nothing, "Temp1", g.Temp, "Temp2", g.Temp - 3, "Baud Rate", 115200).Fields)
+            If g.Kind = "PGA" Then s.Fields.AddRange(Sec(Nothing, "Fpga Count", 2).Fields)
+            list.Add(s)
         Next
         For Each p As SimPool In Pools
             Dim works As Long = CLng(Math.Floor(p.Works)), shares As Long = p.Accepted + p.Rejected

@@ -1,7 +1,7 @@
 ' Stand-in for the mining program that CGWatcher launches and talks to, for tests and trials.
 ' It is not a miner: it simulates a few GPUs (hashrate, shares, temperature, fan follow from elapsed
-' time and intensity) and answers the miner API on 127.0.0.1, one request per connection, in the
-' plain format (`cmd` or `cmd|p1,p2`) or JSON ({"command":"cmd","parameter":"p1,p2"}).
+' time and intensity), optionally USB ASICs and FPGAs (fixed hashrate), and answers the miner API on
+' 127.0.0.1, one request per connection, in the plain format (`cmd` or `cmd|p1,p2`) or JSON ({"command":"cmd","parameter":"p1,p2"}).
 '
 ' Command line (unknown arguments are ignored; "--name=value" works as well as "--name value"):
 '   --api-port N                 API port (default 4028)
@@ -16,13 +16,17 @@
 '   --temp-target/--temp-overheat/--temp-cutoff LIST   per GPU (defaults 75/85/95): auto fan and the notify counts
 '   --state FILE                 test state file (below)
 '   --gpus N                     number of simulated GPUs (default 2)
+'   --ascs N, --pgas N           number of simulated USB ASICs (ASC, driver BAS, 400 MH/s) and FPGAs (PGA, driver
+'                                ICA, 200 MH/s; both /600 with --scrypt), default 0; in devs etc. after the GPUs
 '
 ' State file (--state FILE): plain key=value lines ('#' starts a comment), re-read on every API request
 ' while it exists; removing a key (or the file) ends its effect.
 '   gpuN=alive|sick|dead         health of GPU N (sick/dead: no hashing, Status=Sick/Dead, notify counts)
 '   gpuN.temp=T                  GPU N's temperature is T degrees C (it drifts back once the key is gone)
 '   gpuN.hashrate_factor=F       GPU N hashes F times its normal rate
-'   hashrate_factor=F            every GPU hashes F times its normal rate
+'   ascN=..., ascN.temp=T, ascN.hashrate_factor=F, pgaN=..., pgaN.temp=T, pgaN.hashrate_factor=F
+'                                the same for ASIC N and FPGA N (N counts each kind from 0)
+'   hashrate_factor=F            every device hashes F times its normal rate
 '   noapi=1                      stop answering: each API connection is accepted and closed without a reply
 '
 ' Build: `dotnet build` (on Unix also bundles the native executable bin/Debug/miner with mkbundle).
@@ -44,7 +48,7 @@ Module Program
         StartArguments = args
         Restart()
         Console.WriteLine(MINER_NAME & " " & MINER_VERSION & " (stand-in miner): API on 127.0.0.1:" & Opt.ApiPort & ", " &
-                          Opt.GpuCount & " GPU(s), " & If(Opt.Scrypt, "scrypt", "sha256") & ", " & Opt.Pools.Count & " pool(s)")
+                          Opt.GpuCount & " GPU(s), " & Opt.AscCount & " ASC(s), " & Opt.PgaCount & " PGA(s), " & If(Opt.Scrypt, "scrypt", "sha256") & ", " & Opt.Pools.Count & " pool(s)")
         Try
             RunApi(Opt.ApiPort)
         Catch ex As Exception
@@ -76,7 +80,7 @@ Friend Class Options
     Public ConfigPath As String = ""
     Public StatePath As String = ""
     Public Scrypt As Boolean
-    Public GpuCount As Integer = 2
+    Public GpuCount As Integer = 2, AscCount As Integer, PgaCount As Integer
     Public Intensity As String = ""
     Public TempTarget As String = ""
     Public TempOverheat As String = ""
@@ -84,7 +88,7 @@ Friend Class Options
     Public Pools As New List(Of SimPool)
 
     Private Shared ReadOnly ValueOptions() As String = {"--api-port", "--api-allow", "--config", "--url", "--user", "--pass",
-        "--userpass", "--intensity", "--temp-target", "--temp-overheat", "--temp-cutoff", "--state", "--gpus"}
+        "--userpass", "--intensity", "--temp-target", "--temp-overheat", "--temp-cutoff", "--state", "--gpus", "--ascs", "--pgas"}
 
     Sub New(args As String())
         Dim i As Integer = 0
@@ -134,6 +138,8 @@ Friend Class Options
             Case "--temp-cutoff" : TempCutoff = value
             Case "--state" : StatePath = value
             Case "--gpus" : GpuCount = Math.Max(1, CInt(Val(value)))
+            Case "--ascs" : AscCount = Math.Max(0, CInt(Val(value)))
+            Case "--pgas" : PgaCount = Math.Max(0, CInt(Val(value)))
         End Select
     End Sub
 

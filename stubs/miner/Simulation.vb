@@ -1,15 +1,18 @@
 ' Stand-in for the mining program that CGWatcher launches and talks to, for tests and trials.
-' The simulated GPUs and pools: Advance() moves them on by the time since the last request.
+' The simulated GPUs, USB ASICs/FPGAs and pools: Advance() moves them on by the time since the last request.
 
 Imports System.IO
+Imports System.Linq
 
+' A GPU, or (Kind "ASC"/"PGA") a USB ASIC/FPGA: these hash at a fixed rate and ignore the GPU-only fields.
 Friend Class SimGpu
-    Public ID As Integer
+    Public Kind As String = "GPU", DriverName As String = "GPU", Driver As String = "opencl", Model As String = ""
+    Public ID As Integer                        ' index within its kind (= driver id)
     Public Enabled As Boolean = True
     Public Intensity As String = "d"            ' "d" (dynamic) or -10..20
     Public Engine As Integer = 850, MemClock As Integer = 1250, Vddc As Double = 1.1
     Public FanSet As Integer = -1               ' -1 = automatic fan
-    Public TempTarget As Double, TempOverheat As Double, TempCutoff As Double
+    Public TempTarget As Double = 75, TempOverheat As Double = 85, TempCutoff As Double = 95
     Public Temp As Double = 32
     Public Health As String = "Alive"           ' Alive/Sick/Dead, set by the state file
     Public RestartedAt As DateTime = DateTime.MinValue
@@ -34,6 +37,7 @@ End Class
 Friend Module Simulation
     Friend ReadOnly SimLock As New Object
     Friend Gpus As New List(Of SimGpu)
+    Friend Usbs As New List(Of SimGpu)          ' the ASICs, then the FPGAs
     Friend Pools As New List(Of SimPool)
     Friend StartedAt As DateTime
     Friend BestShare As Double
@@ -56,10 +60,21 @@ Friend Module Simulation
         For i As Integer = 0 To o.GpuCount - 1
             Dim g As New SimGpu With {.ID = i, .Intensity = ListItem(o.Intensity, i, "d").ToLowerInvariant,
                 .TempTarget = Val(ListItem(o.TempTarget, i, "75")), .TempOverheat = Val(ListItem(o.TempOverheat, i, "85")),
-                .TempCutoff = Val(ListItem(o.TempCutoff, i, "95")), .LastWell = Epoch(StartedAt)}
+                .TempCutoff = Val(ListItem(o.TempCutoff, i, "95")), .LastWell = Epoch(StartedAt), .Model = "Simulated GPU " & i}
             Gpus.Add(g)
         Next
+        Usbs.Clear()
+        For i As Integer = 0 To o.AscCount + o.PgaCount - 1
+            Dim asc As Boolean = i < o.AscCount, id As Integer = If(asc, i, i - o.AscCount)
+            Usbs.Add(New SimGpu With {.Kind = If(asc, "ASC", "PGA"), .ID = id, .DriverName = If(asc, "BAS", "ICA"),
+                .Driver = If(asc, "bitfury", "icarus"), .Model = "Simulated " & If(asc, "ASIC ", "FPGA ") & id, .LastWell = Epoch(StartedAt)})
+        Next
     End Sub
+
+    ' GPUs first, then the USB devices: the order of devdetails, notify and stats.
+    Friend Function Devices() As List(Of SimGpu)
+        Return Gpus.Concat(Usbs).ToList()
+    End Function
 
     Friend Function Epoch(t As DateTime) As Long
         Return CLng(Math.Floor((t - New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)).TotalSeconds))
@@ -135,8 +150,9 @@ Friend Module Simulation
         LastTick = now
         Dim pool As SimPool = CurrentPool()
         Dim diff1Hashes As Double = If(Opt.Scrypt, 65536.0, 4294967296.0), poolDiff As Double = PoolDifficulty()
-        For Each g As SimGpu In Gpus
-            Dim h As String = StateValue("gpu" & g.ID, "alive").ToLowerInvariant
+        For Each g As SimGpu In Devices()
+            Dim key As String = g.Kind.ToLowerInvariant & g.ID           ' gpuN, ascN, pgaN
+            Dim h As String = StateValue(key, "alive").ToLowerInvariant
             Dim health As String = If(h = "sick", "Sick", If(h = "dead", "Dead", "Alive"))
             If health <> g.Health Then
                 If health = "Sick" Then g.SickCount += 1 : g.Reason = "Device idle for 60s"
@@ -145,14 +161,15 @@ Friend Module Simulation
                 g.Health = health
             End If
             Dim hashing As Boolean = g.Enabled AndAlso GpuStatus(g) = "Alive"
-            g.Rate = If(hashing, If(Opt.Scrypt, 0.025, 15.0) * EffectiveIntensity(g) *
-                Val(StateValue("hashrate_factor", "1")) * Val(StateValue("gpu" & g.ID & ".hashrate_factor", "1")), 0)
+            ' GPUs by intensity; ASICs 400, FPGAs 200 MH/s (scrypt: 1/600 of that, as for the GPUs).
+            Dim full As Double = If(g.Kind = "GPU", If(Opt.Scrypt, 0.025, 15.0) * EffectiveIntensity(g), If(g.Kind = "ASC", 400.0, 200.0) / If(Opt.Scrypt, 600, 1))
+            g.Rate = If(hashing, full * Val(StateValue("hashrate_factor", "1")) * Val(StateValue(key & ".hashrate_factor", "1")), 0)
             If hashing Then g.LastWell = nowEpoch
 
             ' Temperature moves toward the level the load gives (about 40 s time constant) unless the state file fixes it.
-            Dim goal As Double = If(g.Rate > 0, 30 + 55 * EffectiveIntensity(g) / 31, 34)
+            Dim goal As Double = If(g.Rate <= 0, 34, If(g.Kind = "GPU", 30 + 55 * EffectiveIntensity(g) / 31, If(g.Kind = "ASC", 60, 45)))
             g.Temp += (goal - g.Temp) * (1 - Math.Exp(-dt / 40))
-            If StateValue("gpu" & g.ID & ".temp", "") <> "" Then g.Temp = Val(StateValue("gpu" & g.ID & ".temp", ""))
+            If StateValue(key & ".temp", "") <> "" Then g.Temp = Val(StateValue(key & ".temp", ""))
             If g.Temp >= g.TempOverheat AndAlso Not g.WasHot Then g.OverheatCount += 1 : g.LastNotWell = nowEpoch : g.Reason = "Device over heated"
             If g.Temp >= g.TempCutoff AndAlso Not g.WasCut Then g.CutoffCount += 1 : g.LastNotWell = nowEpoch : g.Reason = "Device reached thermal cutoff"
             g.WasHot = g.Temp >= g.TempOverheat
@@ -185,6 +202,6 @@ Friend Module Simulation
             End While
         Next
         ' New work from the pool every 5 s while something hashes.
-        If pool IsNot Nothing AndAlso Gpus.Exists(Function(x) x.Rate > 0) Then pool.Works += dt / 5
+        If pool IsNot Nothing AndAlso Devices().Exists(Function(x) x.Rate > 0) Then pool.Works += dt / 5
     End Sub
 End Module

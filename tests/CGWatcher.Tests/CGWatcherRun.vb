@@ -109,6 +109,11 @@ Public Class CGWatcherRun
         End Select
     End Sub
 
+    ''' <summary>Mouse input on the display, as a person's, which ends the computer's idle time.</summary>
+    Public Shared Sub Input()
+        Process.Start("xdotool", "mousemove_relative -- 1 1 mousemove_relative -- -1 -1").WaitForExit()
+    End Sub
+
     Public Sub Screenshot(ByVal file As String)
         Process.Start("import", "-window root """ & file & """").WaitForExit()
     End Sub

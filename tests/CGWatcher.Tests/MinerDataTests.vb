@@ -39,7 +39,7 @@ Public Class MinerDataTests
     End Function
 
     ''' <summary>Text of the text box at a point of the main window.</summary>
-    Private Shared Function Copy(ByVal run As CGWatcherRun, ByVal x As Integer, ByVal y As Integer) As String
+    Friend Shared Function Copy(ByVal run As CGWatcherRun, ByVal x As Integer, ByVal y As Integer) As String
         run.ClickAt(x, y)
         Xdotool("key ctrl+a ctrl+c")
         Thread.Sleep(300)
@@ -51,7 +51,7 @@ Public Class MinerDataTests
         Return text.Replace(vbCr, "")
     End Function
 
-    Private Shared Function WaitCopy(ByVal run As CGWatcherRun, ByVal x As Integer, ByVal y As Integer, ByVal condition As Func(Of String, Boolean), Optional ByVal seconds As Integer = 20) As String
+    Friend Shared Function WaitCopy(ByVal run As CGWatcherRun, ByVal x As Integer, ByVal y As Integer, ByVal condition As Func(Of String, Boolean), Optional ByVal seconds As Integer = 20) As String
         Dim until As Date = Now.AddSeconds(seconds)
         Do
             Dim text As String = Copy(run, x, y)
@@ -66,11 +66,11 @@ Public Class MinerDataTests
 
     ''' <summary>
     ''' CGWatcher with the monitor off, its data read every interval seconds, launching (-s) the stand-in with two GPUs
-    ''' and a state file.
+    ''' (and what minerArgs adds) and a state file.
     ''' </summary>
-    Private Shared Function Mining(ByVal interval As Integer, Optional ByVal ini As String = "") As CGWatcherRun
+    Private Shared Function Mining(ByVal interval As Integer, Optional ByVal ini As String = "", Optional ByVal minerArgs As String = "") As CGWatcherRun
         Dim run As New CGWatcherRun("[Monitor]" & vbLf & "MonitorOn=False" & vbLf & "AutoLaunchDelay=0" & vbLf & "Interval=" & interval & vbLf & ini)
-        run.WriteProfile(CGWatcherRun.FreePort(), "--gpus 2 --state " & StatePath(run))
+        run.WriteProfile(CGWatcherRun.FreePort(), "--gpus 2 --state " & StatePath(run) & " " & minerArgs)
         run.Start("-s")
         If Not run.WaitFor("cgwatcher.log", "miner started successfully.") Then
             Dim log As String = run.FileText("cgwatcher.log")
@@ -156,23 +156,26 @@ Public Class MinerDataTests
         End Using
     End Sub
 
-    ' UpdateHashrates keeps at most 24 points a series and one temperature series per mining GPU, named after it.
+    ' UpdateHashrates keeps at most 24 points a series and one temperature series per mining GPU and ASIC, named after it.
     <Fact>
-    Public Sub Chart_CapsPointsAt24_OneTemperatureSeriesPerMiningGpu()
+    Public Sub Chart_CapsPointsAt24_OneTemperatureSeriesPerMiningDevice()
         Using form As New Global.CGWatcher.frmMain
             Try
                 Global.CGWatcher.Hardware.HardwareModule.RefreshCompleted = True
                 For id As Integer = 0 To 2
                     Global.CGWatcher.MinerModule.GPUs.Add(New Global.CGWatcher.classGPU With {.ID = id, .IsMining = id < 2, .Temperature = 60 + id})
                 Next
+                Global.CGWatcher.MinerModule.DEVS.Add(New Global.CGWatcher.classDevice With {.Name = "BAS", .DriverID = 1, .IsMining = True, .Temperature = 50,
+                    .DeviceType = Global.CGWatcher.DeviceTypes.ASICDevice})
                 For i As Integer = 1 To 30
                     form.UpdateHashrates()
                 Next
-                Assert.Equal({"Hashrate", "GPU0", "GPU1"}, form.chartHashRate.Series.Select(Function(s) s.Name).ToArray())
+                Assert.Equal({"Hashrate", "GPU0", "GPU1", "BAS1"}, form.chartHashRate.Series.Select(Function(s) s.Name).ToArray())
                 Assert.All(form.chartHashRate.Series, Sub(s) Assert.Equal(24, s.Points.Count))
                 Assert.Equal(61.0, form.chartHashRate.Series("GPU1").Points(23).YValues(0), 3)
             Finally
                 Global.CGWatcher.MinerModule.GPUs.Clear()
+                Global.CGWatcher.MinerModule.DEVS.Clear()
                 Global.CGWatcher.Hardware.HardwareModule.RefreshCompleted = False
             End Try
         End Using
@@ -200,11 +203,11 @@ Public Class MinerDataTests
         End Using
     End Sub
 
-    ' Between polls the hardware timer refreshes the GPUs from the miner; the report lists them with the OpenCL counts
-    ' found at start.
+    ' Between polls the hardware timer refreshes the GPUs and ASICs from the miner; the report lists them with the
+    ' OpenCL counts found at start.
     <Fact>
-    Public Sub Hardware_TimerRefreshesGpus_ReportHasOpenCLCounts()
-        Using run As CGWatcherRun = Mining(3600)
+    Public Sub Hardware_TimerRefreshesDevices_ReportHasOpenCLCounts()
+        Using run As CGWatcherRun = Mining(3600, , "--ascs 2")
             run.ShowTab("Devices")
             Assert.Equal("ALIVE", WaitCopy(run, 175, 515, Function(t) t = "ALIVE"))
             File.WriteAllText(StatePath(run), "gpu0=dead")
@@ -215,6 +218,9 @@ Public Class MinerDataTests
             run.ShowTab("Report")
             Dim report As String = WaitCopy(run, 300, 150, Function(t) t.Contains(" GPU count"))
             Assert.Contains(" GPU count.............................. 2" & vbLf, report)
+            Assert.Contains(" FPGA count............................. 0" & vbLf & " ASIC count............................. 2" & vbLf &
+                            "  ASIC0................................. Simulated ASIC 0" & vbLf & "   -miner ID............................ ASC0" & vbLf, report)
+            Assert.Contains("  ASIC1................................. Simulated ASIC 1" & vbLf, report)
             Assert.Contains(" OpenCL platforms count................ " & If(openCL.Success, openCL.Groups(1).Value, "0") & vbLf, report)
             Assert.Contains(" OpenCL device count................... " & If(openCL.Success, openCL.Groups(2).Value, "0") & vbLf, report)
         End Using

@@ -186,6 +186,45 @@ Public Class MonitorTests
         End Using
     End Sub
 
+    ' An ASIC turning sick restarts the miner past the grace period when RestartOnSickDeadUSBDevices is on; with it off,
+    ' nothing is restarted. (The first run of a version older than 1.2.8.0 turns it on, so the ini names this version.)
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SickAsic_MinerRestartedOnlyWithTheUsbDeviceCheck(ByVal usbCheck As Boolean)
+        Dim version As String = GetType(Global.CGWatcher.classDevice).Assembly.GetName().Version.ToString()
+        Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "RestartOnSickDeadUSBDevices=" & usbCheck & vbLf, "asc1=sick", "--ascs 2",
+                                          "[CGWatcher]" & vbLf & "Version=" & version & vbLf)
+            Dim pid As Integer = MinerPids(run).Single
+            If usbCheck Then
+                AssertLog(run, "BAS1 - Simulated ASIC 1 (1:6) is SICK! Attempting to restart miner...")
+                AssertLog(run, "Monitor check aborted after restart initiated: Sick or dead device.", 30)
+            Else
+                ' Past the 30 s grace period the checks run every 2 s.
+                Thread.Sleep(40000)
+                Assert.DoesNotContain("SICK", run.FileText("cgwatcher.log"))
+                Assert.Equal(pid, MinerPids(run).Single)
+            End If
+        End Using
+    End Sub
+
+    ' Idle: a minute without input (the X server's idle time) sets both GPUs to the idle intensity; the report's idle
+    ' seconds count up, and input restores the intensities and drops them.
+    <Fact>
+    Public Sub Idle_IntensityLoweredAfterAMinuteWithoutInput_RestoredOnInput_ReportCountsIdleSeconds()
+        Using run As CGWatcherRun = Start("AdjustIntensityOnIdle=True" & vbLf & "IdleIntensity=5" & vbLf & "MinutesBeforeIdle=1" & vbLf)
+            run.ShowTab("Report")
+            AssertLog(run, "The computer has been idle for 1 minute(s); intensity set to 5 on 2 GPU(s).", 90)
+            Thread.Sleep(6000)
+            run.ClickAt(87, 521)
+            AssertLog(run, "The computer is no longer idle; intensity restored on 2 GPU(s).", 10)
+            Assert.Matches(" System idle seconds\.+ 1 minute", MinerDataTests.Copy(run, 300, 150))
+            run.ClickAt(87, 521)
+            Dim report As String = MinerDataTests.WaitCopy(run, 300, 150, Function(t) Regex.IsMatch(t, " System idle seconds\.+ [0-9.]+ seconds?" & vbLf))
+            Assert.Matches(" System idle seconds\.+ [0-9.]+ seconds?" & vbLf, report)
+        End Using
+    End Sub
+
     ' Job 8: a miner closed outside CGWatcher is started again when EnsureStaysRunning is set.
     <Fact>
     Public Sub MinerClosedOutside_StartedAgain()

@@ -51,8 +51,8 @@ Public Class OutputRemoteTests
     End Function
 
     ' Data output with two fields checked (names match in any case; columns in list order), a header once, then rows
-    ' every second. Cancel on the Settings tab reloads the saved settings: a changed field list and delimiter start a
-    ' new header.
+    ' every second. Cancel on the Settings tab reloads the saved settings as start-up loads them (an interval of 0 is put
+    ' right to 1): a changed field list and delimiter start a new header.
     <Fact>
     Public Sub DataOutput_HeaderOnceThenRows_SettingsCancelReloadsFieldsAndDelimiter()
         Using run As New CGWatcherRun("[Data]" & vbLf & "Output=True" & vbLf & "OutputInterval=1" & vbLf & "OutputDelimiter=;" & vbLf &
@@ -65,11 +65,14 @@ Public Class OutputRemoteTests
                 Assert.Matches("^[^;]+;0;INACTIVE$", row)
             Next
 
-            File.WriteAllText(run.IniPath, "[Data]" & vbLf & "Output=True" & vbLf & "OutputInterval=1" & vbLf & "OutputDelimiter=," & vbLf &
+            File.WriteAllText(run.IniPath, "[Data]" & vbLf & "Output=True" & vbLf & "OutputInterval=0" & vbLf & "OutputDelimiter=," & vbLf &
                               "[DataFields]" & vbLf & "Profile=" & vbLf)
             run.ShowTab("Settings")
             run.ClickAt(511, 526)
             Assert.True(run.WaitFor("data_output.txt", "DateTime,Profile" & vbLf, 15), run.FileText("data_output.txt"))
+            Assert.Contains("Setting [Data] OutputInterval changed from 0 to 1", run.FileText("cgwatcher.log"))
+            Assert.DoesNotContain("LoadSettingsFromINI Error", run.FileText("cgwatcher.log"))
+            Assert.Equal("1", run.Setting("Data", "OutputInterval"))
             rows = Lines(run.FileText("data_output.txt"))
             Dim header As Integer = Array.IndexOf(rows, "DateTime,Profile")
             rows = WaitLines(run, "data_output.txt", header + 3)

@@ -38,15 +38,18 @@ Public Class ScheduleTests
     End Function
 
     <Fact>
-    Public Sub StartUp_LoadsScheduleIni_GivesFreeIDs_RunOnceActionIsRemovedAndFileSaved()
+    Public Sub StartUp_LoadsScheduleIni_GivesFreeIDs_IgnoresUnknownNames_RunOnceActionIsRemovedAndFileSaved()
         Using run As New CGWatcherRun()
             File.WriteAllText(Path.Combine(run.Dir, "schedule.ini"),
                 "[First]" & vbLf & "ID=1" & vbLf & "Action=RunProgram" & vbLf & "Value=/bin/touch" & vbLf & "Value2=" & Path.Combine(run.Dir, "loaded.txt") & vbLf & "RunOnce=True" & vbLf &
                 "[Second]" & vbLf & "ID=1" & vbLf & "Action=2" & vbLf & "Frequency=Daily" & vbLf & "Time=12:00" & vbLf & "Enabled=False" & vbLf &
-                "[Third]" & vbLf & "Action=stopminer" & vbLf & "Frequency=WeeklyDays" & vbLf & "Days=Mon" & vbLf)
+                "[Third]" & vbLf & "Action=stopminer" & vbLf & "Frequency=WeeklyDays" & vbLf & "Days=Mon" & vbLf &
+                "[Typo]" & vbLf & "Action=DisableGPU" & vbLf & "[Typo2]" & vbLf & "Action=StopMiner" & vbLf & "Frequency=Hourly" & vbLf)
             run.Start()
             Assert.True(run.WaitFor("cgwatcher.log", "Scheduler: loaded 3 scheduled action(s), 2 enabled."), run.FileText("cgwatcher.log"))
             Assert.True(run.WaitFor("cgwatcher.log", "Scheduler: run {Run /bin/touch"), run.FileText("cgwatcher.log"))
+            Assert.Contains("Scheduler: ignored scheduled action Typo: unknown action 'DisableGPU'.", run.FileText("cgwatcher.log"))
+            Assert.Contains("Scheduler: ignored scheduled action Typo2: unknown frequency 'Hourly'.", run.FileText("cgwatcher.log"))
             Assert.True(File.Exists(Path.Combine(run.Dir, "loaded.txt")))
             ' The run-once action is gone and the file is saved with the IDs the others were given.
             Assert.True(run.WaitFor("schedule.ini", "[Action3]", 10), run.FileText("schedule.ini"))
@@ -54,6 +57,7 @@ Public Class ScheduleTests
             Assert.DoesNotContain("[Action1]", saved)
             Assert.Contains("[Action2]" & vbLf & "ID = 2" & vbLf & "Enabled = False" & vbLf & "Action = RestartMiner", saved.Replace(vbCr, ""))
             Assert.Contains("Action = StopMiner", saved)
+            Assert.DoesNotContain("[Action4]", saved)
             Assert.DoesNotContain("Schedule exception", run.FileText("cgwatcher.log"))
             Assert.DoesNotContain("NextRunTimes exception", run.FileText("cgwatcher.log"))
         End Using
@@ -92,7 +96,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub Frequencies_ProgramIdleAndEvent_ReapplyAfterRestart_FailLimitUntilRestart()
+    Public Sub Frequencies_ProgramAndEvent_ReapplyAfterRestart_FailLimitUntilRestart()
         Dim port As Integer = CGWatcherRun.FreePort()
         Dim prog As Process = Nothing
         Using run As New CGWatcherRun("[Monitor]" & vbLf & "ScheduledActionFailThreshold=2" & vbLf)
@@ -104,17 +108,12 @@ Public Class ScheduleTests
                 File.WriteAllText(Path.Combine(run.Dir, "schedule.ini"), ScheduleIni("Action=StartMiner",
                     "Action=SetIntensity;Value=9;PersistAfterRestart=True;Frequency=WhileTargetProgramIsRunning;FrequencyOption=" & progName,
                     "Action=SendCommandToMinerAPI;Value=gpufan|0,55;Frequency=WhileTargetProgramIsNotRunning;FrequencyOption=" & progName & "x",
-                    "Action=SendCommandToMinerAPI;Value=gpufan|0,44;Frequency=WhileComputerIsIdle",
-                    "Action=SendCommandToMinerAPI;Value=gpufan|0,33;Frequency=EveryXMinutes;FrequencyDuration=1",
                     "Action=SwitchPool;Value=5",
                     "Action=SendCommandToMinerAPI;Value=gpufan|1,99;Frequency=WhenEventOccurs;FrequencyOption=Device_SickOrDead",
                     "Action=RestartMiner" & DailyIn(85)))
                 run.Start()
                 Assert.True(run.WaitFor("cgwatcher.log", "Scheduler: run {Set all GPUs intensity to 9 (while " & progName & " is running)} scheduled action success!", 90), run.FileText("cgwatcher.log"))
                 Assert.True(run.WaitFor("cgwatcher.log", "(GPU 0 fan set to 55)", 10), run.FileText("cgwatcher.log"))
-                ' GetIdleSeconds is 0 here, so the computer is never idle: WhileComputerIsIdle runs (the engine runs it while
-                ' NOT idle) and EveryXMinutes, which waits for idle minutes, never does.
-                Assert.True(run.WaitFor("cgwatcher.log", "(GPU 0 fan set to 44)", 10), run.FileText("cgwatcher.log"))
                 File.WriteAllText(Path.Combine(run.Dir, "miner.state"), "gpu1=sick" & vbLf)
                 Assert.True(run.WaitFor("cgwatcher.log", "on event Device_SickOrDead (GPU1)...", 40), run.FileText("cgwatcher.log"))
                 Assert.True(run.WaitFor("cgwatcher.log", "(GPU 1 fan set to 99)", 5), run.FileText("cgwatcher.log"))
@@ -130,10 +129,29 @@ Public Class ScheduleTests
                     Thread.Sleep(500)
                 Loop
                 Assert.True(Count(run.FileText("cgwatcher.log"), "unable to switch to pool 5") >= 3, run.FileText("cgwatcher.log"))
-                Assert.DoesNotContain("gpufan|0,33' to the miner API (after 1 idle minute(s))} scheduled action success", run.FileText("cgwatcher.log"))
             Finally
                 If prog IsNot Nothing AndAlso Not prog.HasExited Then prog.Kill()
             End Try
+        End Using
+    End Sub
+
+    ' The idle frequencies on the X server's idle time, with MinutesBeforeIdle 1: neither runs within a minute of input;
+    ' a minute without input runs both.
+    <Fact>
+    Public Sub IdleFrequencies_RunAfterAMinuteWithoutInput_NotBefore()
+        Using run As New CGWatcherRun("[Monitor]" & vbLf & "MinutesBeforeIdle=1" & vbLf)
+            run.WriteProfile(CGWatcherRun.FreePort())
+            File.WriteAllText(Path.Combine(run.Dir, "schedule.ini"), ScheduleIni("Action=StartMiner",
+                "Action=SendCommandToMinerAPI;Value=gpufan|0,44;Frequency=WhileComputerIsIdle",
+                "Action=SendCommandToMinerAPI;Value=gpufan|0,33;Frequency=EveryXMinutes;FrequencyDuration=1"))
+            CGWatcherRun.Input()
+            Dim lastInput As Date = Now
+            run.Start()
+            Assert.True(run.WaitFor("cgwatcher.log", "Scheduler: started miner.", 90), run.FileText("cgwatcher.log"))
+            Assert.DoesNotContain("fan set to", run.FileText("cgwatcher.log"))
+            Assert.True(run.WaitFor("cgwatcher.log", "(GPU 0 fan set to 44)", 60), run.FileText("cgwatcher.log"))
+            Assert.True(Now - lastInput > TimeSpan.FromSeconds(58), "ran " & (Now - lastInput).ToString & " after input")
+            Assert.True(run.WaitFor("cgwatcher.log", "(GPU 0 fan set to 33)", 10), run.FileText("cgwatcher.log"))
         End Using
     End Sub
 
