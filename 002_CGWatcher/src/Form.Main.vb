@@ -27,6 +27,9 @@ Partial Class frmMain
             Dim d As New LoadSettingsFromINIFileDelegate(AddressOf LoadSettingsFromINIFile)
             Me.Invoke(d, New Object() {IsReload})
         Else
+            ' Start-up and a reload alike load numbers brought into their boxes' ranges.
+            FixSettings()
+
             'Miner
             Miner.rpcIPAddress = CGWatcher.CString(CGWatcher.GetSetting("Miner", "Address", "127.0.0.1"), "")
             ' An empty address becomes the loopback address and is saved, so the INI always holds

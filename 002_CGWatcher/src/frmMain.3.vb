@@ -146,7 +146,6 @@ Partial Class frmMain
 
         'Load CGWATCHER SETTINGS
         SetStatus("Loading settings...")
-        FixSettings()
         LoadSettingsFromINIFile()
         If Monitor.AllowDisableWERUI Then
             SetStatus("Disabling WER UI...")

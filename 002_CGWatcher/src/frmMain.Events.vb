@@ -296,7 +296,6 @@ Partial Friend Class frmMain
     ''' Discards changes on the Settings tab by loading the saved settings again.
     ''' </summary>
     Private Sub cmdSettings_Cancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSettings_Cancel.Click
-        FixSettings()
         LoadSettingsFromINIFile(True)
     End Sub
 
