@@ -11,7 +11,7 @@ Public Class CGWatcherRun
 
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "cgw_" & Guid.NewGuid().ToString("N"))
     Public Proc As Process
-    Private Shared ReadOnly Root As String = FindRoot()
+    Friend Shared ReadOnly Root As String = FindRoot()
 
     Private Shared Function FindRoot() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
@@ -138,6 +138,16 @@ Public Class CGWatcherRun
             Thread.Sleep(250)
         Loop
         Return False
+    End Function
+
+    ''' <summary>Waits until the condition holds; False after the time is up.</summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > until Then Return False
+            Thread.Sleep(250)
+        Loop
+        Return True
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -19,15 +19,6 @@ Public Class MinerDataTests
         End Using
     End Function
 
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do Until condition()
-            If Now > until Then Return False
-            Thread.Sleep(250)
-        Loop
-        Return True
-    End Function
-
     ''' <summary>Texts of the windows whose name matches the pattern (extended regex).</summary>
     Private Shared Function Names(ByVal pattern As String) As String()
         Return Xdotool("search --name """ & pattern & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).
@@ -35,7 +26,7 @@ Public Class MinerDataTests
     End Function
 
     Private Shared Function Shown(ByVal pattern As String, Optional ByVal seconds As Integer = 30) As Boolean
-        Return WaitFor(Function() Names(pattern).Length > 0, seconds)
+        Return CGWatcherRun.WaitFor(Function() Names(pattern).Length > 0, seconds)
     End Function
 
     ''' <summary>Text of the text box at a point of the main window.</summary>
@@ -139,7 +130,7 @@ Public Class MinerDataTests
             Thread.Sleep(7000)
             Assert.Equal(frozen, stamp())
             run.ClickAt(87, 521)
-            Assert.True(WaitFor(Function() stamp() <> frozen, 15))
+            Assert.True(CGWatcherRun.WaitFor(Function() stamp() <> frozen, 15))
         End Using
     End Sub
 
@@ -148,10 +139,10 @@ Public Class MinerDataTests
     Public Sub Chart_HashrateLabels_DotsWithoutApiAccess()
         Using run As CGWatcherRun = Mining(1)
             run.ShowTab("Status")
-            Assert.True(WaitFor(Function() Names("^[1-9][0-9,]*\.[0-9]{2} Mh/s$").Length >= 2), run.FileText("cgwatcher.log"))
+            Assert.True(CGWatcherRun.WaitFor(Function() Names("^[1-9][0-9,]*\.[0-9]{2} Mh/s$").Length >= 2, 30), run.FileText("cgwatcher.log"))
             File.WriteAllText(StatePath(run), "noapi=1")
             Assert.True(Shown("^CGWatcher \(Stand-in\)$"), run.FileText("cgwatcher.log"))
-            Assert.True(WaitFor(Function() Names("^\.\.\.$").Length >= 2, 10))
+            Assert.True(CGWatcherRun.WaitFor(Function() Names("^\.\.\.$").Length >= 2, 10))
             Assert.Equal("...", Copy(run, 196, 286))
         End Using
     End Sub

@@ -24,15 +24,6 @@ Public Class MonitorTests
         Return Exec("xdotool", "search --name """ & pattern & """").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do Until condition()
-            If Now > until Then Return False
-            Thread.Sleep(250)
-        Loop
-        Return True
-    End Function
-
     ' CGWatcher started with -s, the monitor on every 2 s (30 s start grace); the stand-in reads miner.state beside it.
     Private Shared Function Start(ByVal monitorIni As String, Optional ByVal state As String = "", Optional ByVal minerArgs As String = "", Optional ByVal ini As String = "", Optional ByVal args As String = "-s") As CGWatcherRun
         Dim run As New CGWatcherRun("[Settings]" & vbLf & "NoPromptOnExit=True" & vbLf & ini & "[Monitor]" & vbLf & "MonitorOn=True" & vbLf &
@@ -74,7 +65,7 @@ Public Class MonitorTests
             AssertLog(run, "has been continuously mining for", 20)
             AssertLog(run, "Monitor check aborted after restart initiated: Regular restart.")
             run.ShowTab("Report")
-            Assert.True(WaitFor(Function() Find("Restarts performed\.+ 1\b").Length > 0, 20), "report: restart not counted")
+            Assert.True(CGWatcherRun.WaitFor(Function() Find("Restarts performed\.+ 1\b").Length > 0, 20), "report: restart not counted")
         End Using
     End Sub
 
@@ -113,16 +104,12 @@ Public Class MonitorTests
             Dim pid As Integer = MinerPids(run).Single
             SetState(run, "noapi=1")
             AssertLog(run, "I lost API access to a process in which I had it (PID: " & pid & "). Attempting to restart miner...")
-            Assert.True(WaitFor(Function() Not MinerPids(run).Contains(pid), 20))
+            Assert.True(CGWatcherRun.WaitFor(Function() Not MinerPids(run).Contains(pid), 20))
         End Using
     End Sub
 
     Private Shared Function RequestsLog() As String
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(d, "CGWatcher.sln"))
-            d = Path.GetDirectoryName(d.TrimEnd("/"c))
-        Loop
-        Return Path.Combine(d, "stubs", "shutdown", "requests.log")
+        Return Path.Combine(CGWatcherRun.Root, "stubs", "shutdown", "requests.log")
     End Function
 
     Private Shared Function RequestsSince(ByVal length As Long) As String
@@ -140,11 +127,11 @@ Public Class MonitorTests
             AssertLog(run, "but am inside the miner's startup grace period", 20)
             AssertLog(run, "Total hashrate was below 100 Mh/s (")
             AssertLog(run, "Preparing to perform computer restart in 10 seconds...", 5)
-            Assert.True(WaitFor(Function() Find("^Your computer will be restarted in: +[0-9]+ seconds\.$").Length > 0, 5), "no countdown")
+            Assert.True(CGWatcherRun.WaitFor(Function() Find("^Your computer will be restarted in: +[0-9]+ seconds\.$").Length > 0, 5), "no countdown")
             Assert.NotEmpty(Find("^Total hashrate was below 100 Mh/s .* for at least 4 seconds\.\.\.\.$"))
             Assert.DoesNotContain("shutdown", RequestsSince(before))
             AssertLog(run, "Attempting to restart computer, initiated Total hashrate", 15)
-            Assert.True(WaitFor(Function() RequestsSince(before).Contains("shutdown /r /t 0 /c Total hashrate was below 100 Mh/s ("), 5), RequestsSince(before))
+            Assert.True(CGWatcherRun.WaitFor(Function() RequestsSince(before).Contains("shutdown /r /t 0 /c Total hashrate was below 100 Mh/s ("), 5), RequestsSince(before))
             Assert.Contains(" /f", RequestsSince(before))
         End Using
     End Sub
@@ -156,7 +143,7 @@ Public Class MonitorTests
         Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
         Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "SickDeadGPURestartType=1" & vbLf, "gpu1=dead")
             AssertLog(run, "Preparing to perform computer restart in 30 seconds...")
-            Assert.True(WaitFor(Function() Find("^&Cancel$").Length > 0, 5))
+            Assert.True(CGWatcherRun.WaitFor(Function() Find("^&Cancel$").Length > 0, 5))
             Exec("xdotool", "mousemove --window " & Find("^&Cancel$")(0) & " 10 10 click 1")
             AssertLog(run, "Restart canceled by user.", 5)
             AssertLog(run, "User canceled computer restart; restarting miner to resolve DEAD GPU1 issue...", 5)
@@ -233,7 +220,7 @@ Public Class MonitorTests
             Dim pid As Integer = MinerPids(run).Single
             Exec("kill", "-9 " & pid)
             AssertLog(run, "The miner is closed outside of CGWatcher and you've requested for me to ensure it stays running. Attempting to start...", 30)
-            Assert.True(WaitFor(Function() MinerPids(run).Length = 1 AndAlso MinerPids(run)(0) <> pid, 20))
+            Assert.True(CGWatcherRun.WaitFor(Function() MinerPids(run).Length = 1 AndAlso MinerPids(run)(0) <> pid, 20))
         End Using
     End Sub
 
@@ -244,9 +231,9 @@ Public Class MonitorTests
         Using run As CGWatcherRun = Start("", ini:="[DonationMining]" & vbLf & "Enabled=True" & vbLf & "Duration=0.005" & vbLf & "StartMiner=True" & vbLf, args:="")
             AssertLog(run, "Donation mining started for 18 seconds. Thank you!", 10)
             run.ShowTab("Schedule")
-            Assert.True(WaitFor(Function() Find("^Donation mining in progress \(").Length > 0, 10), "status label")
+            Assert.True(CGWatcherRun.WaitFor(Function() Find("^Donation mining in progress \(").Length > 0, 10), "status label")
             AssertLog(run, "Donation mining ended. Thank you!")
-            Assert.True(WaitFor(Function() MinerPids(run).Length = 0, 20), "miner left running")
+            Assert.True(CGWatcherRun.WaitFor(Function() MinerPids(run).Length = 0, 20), "miner left running")
             Assert.Equal("False", run.Setting("DonationMining", "MinerWasStarted"))
             Assert.True(CDate(run.Setting("DonationMining", "LastStopTime")) > CDate(run.Setting("DonationMining", "LastStartTime")))
             Assert.DoesNotContain("addpool", run.FileText("cgwatcher.log"))
@@ -271,7 +258,7 @@ Public Class MonitorTests
             End Try
             Assert.True(run.WaitFor("cgwatcher.log", "Active profile is"), run.FileText("cgwatcher.log"))
             Assert.Contains("WER DontShowUI value exists (0) and was set to 1 (disabled).", run.FileText("cgwatcher.log"))
-            Assert.True(WaitFor(Function() File.ReadAllText(values).Contains(">1</value>"), 15), File.ReadAllText(values))
+            Assert.True(CGWatcherRun.WaitFor(Function() File.ReadAllText(values).Contains(">1</value>"), 15), File.ReadAllText(values))
             Assert.Equal("0", run.Setting("CGWatcher", "WERUIDefault"))
             CloseWindow(Find("^CGWatcher - ")(0))
             Assert.True(run.Proc.WaitForExit(20000), "CGWatcher did not close")
@@ -299,7 +286,7 @@ Public Class MonitorTests
                     MinerModule.Miner.rpcPort = port
                     MinerModule.Miner.ProcessID = miner.Id
                     MinerModule.Miner.ArgumentedConfigFile = New classConfigFile
-                    Assert.True(WaitFor(Function()
+                    Assert.True(CGWatcherRun.WaitFor(Function()
                                             MinerModule.Miner.RunPrivilegedCommand()
                                             Return MinerModule.Miner.HasFullAPIAccess
                                         End Function, 10))

@@ -25,16 +25,7 @@ Public Class OutputRemoteTests
     End Function
 
     Private Shared Function WaitWindow(ByVal pattern As String, Optional ByVal seconds As Integer = 20) As Boolean
-        Return WaitFor(Function() Find(pattern).Length > 0, seconds)
-    End Function
-
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do Until condition()
-            If Now > until Then Return False
-            Thread.Sleep(250)
-        Loop
-        Return True
+        Return CGWatcherRun.WaitFor(Function() Find(pattern).Length > 0, seconds)
     End Function
 
     Private Shared Function WindowText(ByVal id As String) As String
@@ -46,7 +37,7 @@ Public Class OutputRemoteTests
     End Function
 
     Private Shared Function WaitLines(ByVal run As CGWatcherRun, ByVal name As String, ByVal count As Integer) As String()
-        WaitFor(Function() Lines(run.FileText(name)).Length >= count, 30)
+        CGWatcherRun.WaitFor(Function() Lines(run.FileText(name)).Length >= count, 30)
         Return Lines(run.FileText(name))
     End Function
 
@@ -125,7 +116,7 @@ Public Class OutputRemoteTests
             Assert.Equal("False", run.Setting("Remote", "Enabled"))
             Assert.ThrowsAny(Of SocketException)(Function() New TcpClient("127.0.0.1", 5121))
             run.ClickAt(128, 134)
-            Assert.True(WaitFor(Function() Regex.Matches(run.FileText("cgwatcher.log"), "Listening for CGRemote").Count = 2), run.FileText("cgwatcher.log"))
+            Assert.True(CGWatcherRun.WaitFor(Function() Regex.Matches(run.FileText("cgwatcher.log"), "Listening for CGRemote").Count = 2, 20), run.FileText("cgwatcher.log"))
             Assert.Equal("True", run.Setting("Remote", "Enabled"))
         End Using
     End Sub
@@ -220,7 +211,7 @@ Public Class OutputRemoteTests
             run.WriteProfile(CGWatcherRun.FreePort())
             run.Start()
             Assert.True(run.WaitFor("cgwatcher.log", "miner started successfully."), run.FileText("cgwatcher.log"))
-            WaitFor(Function() Lines(run.FileText("cgwatcher.log")).Length >= 40, 30)
+            CGWatcherRun.WaitFor(Function() Lines(run.FileText("cgwatcher.log")).Length >= 40, 30)
             Assert.Contains("]   [D] ", run.FileText("cgwatcher.log"))
 
             run.ShowTab("Log")

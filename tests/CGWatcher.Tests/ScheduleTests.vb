@@ -29,11 +29,7 @@ Public Class ScheduleTests
     End Function
 
     Private Shared Function ShutdownRequests() As String
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(d, "CGWatcher.sln"))
-            d = Path.GetDirectoryName(d.TrimEnd("/"c))
-        Loop
-        Dim log As String = Path.Combine(d, "stubs", "shutdown", "requests.log")
+        Dim log As String = Path.Combine(CGWatcherRun.Root, "stubs", "shutdown", "requests.log")
         Return If(File.Exists(log), File.ReadAllText(log), "")
     End Function
 
