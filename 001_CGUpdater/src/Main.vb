@@ -21,7 +21,7 @@ Module Main
 #End Region
 
     Public Sub GetNewFile()
-        Dim RemainingCommandLine As String = "" ' The command line arguments to be passed to the executable after the restart. Defaults to '-autorestart' if empty.
+        Dim RemainingCommandLine As String = "" ' The command line arguments to be passed to the executable after the restart. Defaults to '-update' if empty.
         Dim FilesOK As Boolean = True ' Does the list of parameters contain an executable and at least one file? Defaults to true if this is a restart.
 
         ' Separates the command line arguments into their parts.
@@ -86,6 +86,7 @@ Module Main
             End If
             If aryTemp.GetUpperBound(0) >= 3 Then
                 RemainingCommandLine = aryTemp(3)
+                CommandLine = RemainingCommandLine
             End If
             If aryTemp.GetUpperBound(0) >= 4 Then
                 CommandLine = aryTemp(4)
@@ -130,7 +131,8 @@ Module Main
             frmUpdate.lblStatus.Text = "Downloading (" & (Index + 1) & "/" & Files.Count & "): " & IO.Path.GetFileName(Files(Index).FileName) & "... 0% complete"
             frmUpdate.lblStatus.Refresh()
 
-            ' Create the WebClient
+            ' Create the WebClient (the previous file's one is done)
+            If myWebClient IsNot Nothing Then myWebClient.Dispose()
             myWebClient = New System.Net.WebClient
             myWebClient.Headers.Add("user-agent", "Mozilla/5.0 (Windows NT 6.2; WOW64) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/29.0.1547.2 Safari/537.36")
             AddHandler myWebClient.DownloadFileCompleted, AddressOf DownloadCompleted
@@ -227,10 +229,10 @@ Module Main
                         ' Postpone the copy because we're updating the executable program that's currently running.
                         UpdatedFileCount += 1
                     Else
-                        ' Replace the file
+                        ' Replace the file: copied over it, so the old file stays if the copy fails
                         Try
-                            If IO.File.Exists(.FileName) Then IO.File.Delete(.FileName)
-                            IO.File.Move(.NewFileName, .FileName)
+                            IO.File.Copy(.NewFileName, .FileName, True)
+                            IO.File.Delete(.NewFileName)
                             UpdatedFileCount += 1
                         Catch ex As Exception
                             FailedDownloadString &= vbNewLine & "    " & IO.Path.GetFileName(.FileName) ' Add the file to the failed download list
@@ -293,7 +295,7 @@ Module Main
                 MsgBox("The " & PROGRAM & " executable (" & Executable & ") was not found. You will need to start this program to complete the update process.", vbOKOnly + vbExclamation, APP_TITLE)
             Else
                 ' The file exists, so start it
-                Process.Start(Executable, "-update")
+                Process.Start(Executable, If(CommandLine = "", "-update", CommandLine))
             End If
         Catch ex As Exception
             MsgBox("An exception occurred when attempting to launch '" & Executable & "' after update completed: " & ex.Message.ToString() & vbNewLine & "You will need to start this program to complete the update process.", vbOKOnly + vbExclamation, APP_TITLE)
@@ -306,7 +308,8 @@ Module Main
         If CurrentFileIndex < Files.Count - 1 Then
             ' There are additional files to download
             CurrentFileIndex += 1
-            DownloadFile(CurrentFileIndex)
+            ' A file that fails to start downloading is done too; Finish reports it.
+            If Not DownloadFile(CurrentFileIndex) Then DownloadCompleted()
         Else
             ' All files have been downloaded
             DownloadComplete = True

@@ -106,14 +106,15 @@ Friend Class ConnectionInfo
                 info.Client.Close()
                 Exit Sub
             End If
-            ' EndRead returns the number of bytes that are valid in _Buffer. A -1 set in the Catch
-            ' below marks a failed read.
+            ' EndRead returns the number of bytes that are valid in _Buffer: 0 when the peer closed
+            ' the connection, so no further read is started. A -1 set in the Catch below marks a
+            ' failed read.
             info._LastReadLength = info.Stream.EndRead(result)
             ' Copy the bytes out before re-arming the read, because the next read reuses _Buffer.
             For i = 0 To _LastReadLength - 1
                 info._DataQueue.Enqueue(info._Buffer(i))
             Next
-            info.AwaitData()
+            If info._LastReadLength > 0 Then info.AwaitData()
         Catch ex
             sEx = ex.Message.ToString
             If Not (ex.InnerException Is Nothing) Then

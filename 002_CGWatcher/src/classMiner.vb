@@ -471,7 +471,7 @@ Partial Friend Class classMiner
                             If CancelWaitForStart Then Exit For
                         End If
                     Next
-                    If waitCount >= waitForStartMethod Then
+                    If waitCount > waitForStartMethod Then
                         Log("[D] Miner.StartMining..LoadNewMinerProcess failed after " & waitForStartMethod & " seconds! It's not looking good, sir.")
                     End If
                 Else
@@ -564,10 +564,10 @@ Partial Friend Class classMiner
                         If strtAttempt > 1 Then SetStatus("Start threshold met, killing process (" & GetNumberWord(strtAttempt) & " attempt)...")
                     Next
 
-                    If strtAttempt < 10 Then
+                    If strtAttempt <= 10 Then
                         Log("[D] Miner process " & xProcessId & " killed on " & GetNumberWord(strtAttempt) & " attempt.")
                     Else
-                        Log("[D] Miner process " & xProcessId & " could not be killed in " & strtAttempt & " attempts!")
+                        Log("[D] Miner process " & xProcessId & " could not be killed in " & strtAttempt - 1 & " attempts!")
                     End If
 
                     'Kill off and stop trying to start

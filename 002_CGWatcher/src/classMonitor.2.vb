@@ -317,6 +317,7 @@ ErrHandler:
             If Not Miner.UserStoppedMiner AndAlso Not Miner.CGWatcherStoppedMiner Then
                 If DateDiff(DateInterval.Second, Miner.ProcessStopTime, Now) < 15 Then
                     Log("[D] Monitor.EnsureMinerRunning found miner stopped; I will wait at least 15 seconds to ensure miner is running...")
+                    Return True
                 End If
 
                 ' A miner stopped because of overheating is not started here. The resume time

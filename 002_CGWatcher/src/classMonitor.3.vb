@@ -23,7 +23,7 @@ Partial Friend Class classMonitor
             End If
 
             'check if the active miner process is still running
-            Dim ActiveMinerProc As New Process
+            Dim ActiveMinerProc As Process
             ActiveMinerProc = Process.GetProcessById(Miner.ProcessID)
 
             ' Clearing the stored ID makes whichever process runs next start counting from zero.

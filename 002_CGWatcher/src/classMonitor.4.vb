@@ -448,8 +448,10 @@ Partial Class classMonitor
                                                 ' Cannot increase it.
                                                 If Miner.HashMethod = MinerHashMethod.Scrypt Then
                                                     currentIntensity = SCRYPT_D_INTENSITY_OVERHEAT_START
+                                                    maximumIntensity = 20
                                                 Else
                                                     currentIntensity = SHA256_D_INTENSITY_OVERHEAT_START
+                                                    maximumIntensity = 14
                                                 End If
                                             End If
 

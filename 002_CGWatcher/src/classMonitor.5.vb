@@ -75,7 +75,7 @@ Partial Class classMonitor
                 (DateDiff(DateInterval.Second, LastMonitorCheckTime, Now) < (MINER_PROCESS_START_CUSHION_SECONDS * 1.25)) Then
                 ' Inside the start cushion a repeat pass is dropped, e.g. a cushion of 40 blocks
                 ' passes for 50 seconds after the last one.
-                Return False
+                Return True
             End If
 
             ' Update the check time IMMEDIATELY to overwrite any time lost

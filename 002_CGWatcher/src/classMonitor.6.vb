@@ -262,7 +262,7 @@ Partial Friend Class classMonitor
                             If tScheduledAction.Time = Nothing Then
                                 tScheduledAction.Time = tScheduledAction.NextRunTime
                             Else
-                                tScheduledAction.Time = DateAdd(DateInterval.Minute, dFreqSeconds, tScheduledAction.LastRunTime)
+                                tScheduledAction.Time = DateAdd(DateInterval.Second, dFreqSeconds, tScheduledAction.LastRunTime)
                                 NextRunTime = tScheduledAction.NextRunTime
                             End If
 
@@ -702,8 +702,8 @@ L0:
             ' no value exists so create it
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\Windows Error Reporting", "DontShowUI", 1)
             WriteToLog("[D] WER DontShowUI value was created and set to 1 (disabled).")
-            ' set default value to disabled
-            SaveSetting("CGWatcher", "WERUIDefault", 0)
+            ' no value to restore: kept empty, so restoring deletes the value
+            SaveSetting("CGWatcher", "WERUIDefault", "")
         Else
             ' save existing ShowWERUI value
             SaveSetting("CGWatcher", "WERUIDefault", mvarWERShowUIValue)
@@ -731,9 +731,9 @@ L0:
 
         ' restore previously saved WER Key DontShowUI value
         mvarWERShowUIValue = GetSetting("CGWatcher", "WERUIDefault", 0)
-        If mvarWERShowUIValue Is Nothing Then
+        If mvarWERShowUIValue = "" Then
             ' just delete it from the registry to restore it to its default state
-            My.Computer.Registry.CurrentUser.DeleteValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\Windows Error Reporting\DontShowUI", False)
+            My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\Windows Error Reporting", True).DeleteValue("DontShowUI", False)
             WriteToLog("[D] WER DontShowUI value was deleted because it did not previously exist.")
         Else
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\Windows Error Reporting", "DontShowUI", CInteger(mvarWERShowUIValue, 0))

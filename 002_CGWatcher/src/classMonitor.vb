@@ -184,7 +184,7 @@ err_handler:
                         ' The computer-restart path does not increment RestartCount. Only miner
                         ' restarts, including the fallback below, are counted.
                         If Monitor.PerformComputerRestart(RESTART_COMPUTER_COUNTDOWN_SECONDS, "CGWatcher is restarting your computer as you requested because GPU" & GPUs(x).ID & " (" & GPUs(x).Model & ") is " & DeviceStatus) Then
-
+                            Return False
                         Else
 
                             Log("User canceled computer restart; restarting miner to resolve " & DeviceStatus & " GPU" & GPUs(x).ID & " issue...")
@@ -263,7 +263,7 @@ err_handler:
                     Monitor.Pause()
 
                     If Monitor.PerformComputerRestart(RESTART_COMPUTER_COUNTDOWN_SECONDS, "CGWatcher is restarting your computer as you requested because " & .CustomItemName & " - " & .FullName & " (" & .DevicePath & ") is " & DeviceStatus) Then
-
+                      Return False
                     Else
 
                       Log("User canceled computer restart; restarting miner to resolve " & DeviceStatus & " " & .ItemName & " issue...")

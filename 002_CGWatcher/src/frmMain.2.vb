@@ -645,7 +645,7 @@ Partial Class frmMain
         'Paste
         '
         Me.Paste.Name = "Paste"
-        Me.Paste.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+        Me.Paste.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
         Me.Paste.Size = New System.Drawing.Size(139, 22)
         Me.Paste.Text = "Paste"
         '

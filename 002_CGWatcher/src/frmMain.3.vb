@@ -349,7 +349,7 @@ Partial Class frmMain
             Log("Warning: I strongly recommend you place me in a folder outside of the Program Files, Program Files (x86), ProgramData, Windows, and Desktop folders. Otherwise I may not have permission to write to files unless you run me as Administrator.")
             ShowAlert("Warning: It is strongly recommended that you not store CGWatcher, the miner, or config files in the Program Files, Program Files (x86), ProgramData, Windows, or Desktop folders because CGWatcher may need to be ran as Administrator in order to write to files inside these directories.", 20, AlertTypes.BadAlert)
             SaveSetting("CGWatcher", "WarnedOfProtectedDirectory", True)
-        Else
+        ElseIf Not InProtectedDirectory("") Then
             SaveSetting("CGWatcher", "WarnedOfProtectedDirectory", False)
         End If
 

@@ -126,7 +126,11 @@ Partial Friend Class frmMain
                 If Monitor.Enabled Then
                     strStatistics &= " Current monitor start time............ " & FormatDateTime(Monitor.StartTime, DateFormat.GeneralDate) & vbCrLf
                 Else
-                    strStatistics &= " Last monitor start time............... N/A" & vbCrLf
+                    If Monitor.StartTime <> #12:00:00 AM# Then
+                        strStatistics &= " Last monitor start time............... " & FormatDateTime(Monitor.StartTime, DateFormat.GeneralDate) & vbCrLf
+                    Else
+                        strStatistics &= " Last monitor start time............... N/A" & vbCrLf
+                    End If
                     If Monitor.Enabled = False And Monitor.StopTime <> #12:00:00 AM# Then
                         strStatistics &= " Last monitor stop time................ " & FormatDateTime(Monitor.StopTime, DateFormat.GeneralDate) & vbCrLf
                     Else
@@ -341,7 +345,7 @@ Partial Friend Class frmMain
             ' The coin follows the profile the running miner was started with, not the active
             ' profile, when a miner is running.
             If MinerRunning Then
-                strMinerCoinSymbol = Profiles.ItemByID(Miner.ProfileID).CoinSymbol
+                strMinerCoinSymbol = If(Profiles.ItemByID(Miner.ProfileID)?.CoinSymbol, "")
             Else
                 strMinerCoinSymbol = Profiles.ActiveProfile.CoinSymbol
             End If
@@ -469,7 +473,7 @@ Partial Friend Class frmMain
             ' A running miner reports its own pool list, including time spent per pool. Otherwise
             ' the pools come from the active profile's config and carry no timing. Pools are
             ' numbered from 0.
-            If Miner.IsRunningSafe Then
+            If MinerRunning Then
                 strPoolSection = "Pool statistics:" & vbCrLf
                 'use miner pools
                 For Each oPool As classPool In Miner.Pools
@@ -678,7 +682,7 @@ Partial Friend Class frmMain
                     strDebugSection &= " Current config API port............... N/A (Use default)" & vbCrLf
                 Else
                     If Profiles.ActiveProfile.ConfigFile.api_port > 0 Then
-                        strDebugSection &= " Current config API port............... " & Miner.ArgumentedConfigFile.api_port.ToString & vbCrLf
+                        strDebugSection &= " Current config API port............... " & Profiles.ActiveProfile.ConfigFile.api_port.ToString & vbCrLf
                     Else
                         strDebugSection &= " Current config API port............... N/A (Use default)" & vbCrLf
                     End If

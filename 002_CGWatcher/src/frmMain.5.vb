@@ -264,8 +264,8 @@ Partial Friend Class frmMain
 
                 ' Remove devices that no longer mine (no need to resort)
                 strDebugProgress = "remove_missing_devices"
-                ' Series names are matched against only the first IsMiningCount entries of GPUs
-                ' and DEVS. Any series not matched there is dropped.
+                ' Series names are matched against every entry of GPUs and DEVS. Any series not
+                ' matched there is dropped.
                 intCount = 1
                 Dim intCount2 As Integer = 0
                 Dim blnFound As Boolean = False
@@ -275,7 +275,7 @@ Partial Friend Class frmMain
                 Do While intCount < .Series.Count
                     blnFound = False
                     intCount2 = 0
-                    Do While intCount2 < GPUs.IsMiningCount
+                    Do While intCount2 < GPUs.Count
                         If GPUs.Item(intCount2).MiningDeviceID = .Series(intCount).Name Then
                             blnFound = True
                             Exit Do
@@ -285,7 +285,7 @@ Partial Friend Class frmMain
 
                     If Not blnFound Then
                         intCount2 = 0
-                        Do While intCount2 < DEVS.IsMiningCount
+                        Do While intCount2 < DEVS.Count
                             If DEVS.Item(intCount2).CustomItemName = .Series(intCount).Name Then
                                 blnFound = True
                                 Exit Do

@@ -143,9 +143,12 @@ Public Class UpdaterTests
         Assert.Equal("old a", AppFile("a.txt"))
     End Sub
 
-    <Fact>
-    Public Sub FailingUrl_SaysTheUpdateFailed_AndReplacesNothing()
-        StartUpdater("CGWatcher.exe|||a.txt|http://127.0.0.1:" & FreePort() & "/a.txt||b.dll|" & Url("b.dll") & "|||0|||")
+    ' A refused address fails the first download; an address that is no URL fails the second before it starts.
+    <Theory>
+    <InlineData("a.txt|http://127.0.0.1:{free}/a.txt||b.dll|{url}b.dll")>
+    <InlineData("a.txt|{url}a.txt||b.dll|no address")>
+    Public Sub FailingUrl_SaysTheUpdateFailed_AndReplacesNothing(ByVal files As String)
+        StartUpdater("CGWatcher.exe|||" & files.Replace("{free}", CStr(FreePort())).Replace("{url}", Url("")) & "|||0|||")
         Assert.True(WindowShown("CGWatcher Auto-Update"))
         Assert.Equal("old a", AppFile("a.txt"))
         Assert.Equal("old b", AppFile("b.dll"))

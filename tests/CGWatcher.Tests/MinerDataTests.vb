@@ -153,17 +153,20 @@ Public Class MinerDataTests
         Using form As New Global.CGWatcher.frmMain
             Try
                 Global.CGWatcher.Hardware.HardwareModule.RefreshCompleted = True
+                ' The first GPU and the first ASIC are idle; the devices after them mine.
                 For id As Integer = 0 To 2
-                    Global.CGWatcher.MinerModule.GPUs.Add(New Global.CGWatcher.classGPU With {.ID = id, .IsMining = id < 2, .Temperature = 60 + id})
+                    Global.CGWatcher.MinerModule.GPUs.Add(New Global.CGWatcher.classGPU With {.ID = id, .IsMining = id > 0, .Temperature = 60 + id})
                 Next
-                Global.CGWatcher.MinerModule.DEVS.Add(New Global.CGWatcher.classDevice With {.Name = "BAS", .DriverID = 1, .IsMining = True, .Temperature = 50,
-                    .DeviceType = Global.CGWatcher.DeviceTypes.ASICDevice})
+                For id As Integer = 0 To 1
+                    Global.CGWatcher.MinerModule.DEVS.Add(New Global.CGWatcher.classDevice With {.Name = "BAS", .DriverID = id, .IsMining = id > 0, .Temperature = 50,
+                        .DeviceType = Global.CGWatcher.DeviceTypes.ASICDevice})
+                Next
                 For i As Integer = 1 To 30
                     form.UpdateHashrates()
                 Next
-                Assert.Equal({"Hashrate", "GPU0", "GPU1", "BAS1"}, form.chartHashRate.Series.Select(Function(s) s.Name).ToArray())
+                Assert.Equal({"Hashrate", "GPU1", "GPU2", "BAS1"}, form.chartHashRate.Series.Select(Function(s) s.Name).ToArray())
                 Assert.All(form.chartHashRate.Series, Sub(s) Assert.Equal(24, s.Points.Count))
-                Assert.Equal(61.0, form.chartHashRate.Series("GPU1").Points(23).YValues(0), 3)
+                Assert.Equal(62.0, form.chartHashRate.Series("GPU2").Points(23).YValues(0), 3)
             Finally
                 Global.CGWatcher.MinerModule.GPUs.Clear()
                 Global.CGWatcher.MinerModule.DEVS.Clear()

@@ -136,19 +136,29 @@ Public Class MonitorTests
         End Using
     End Sub
 
-    ' Job 10: a dead GPU with the computer-restart setting shows the 30 s countdown; Cancel hides it, no restart is
-    ' asked, monitoring resumes and the miner is restarted instead.
-    <Fact>
-    Public Sub ComputerRestartCanceled_MinerRestartedInstead()
+    ' Job 10: a dead GPU with the computer-restart setting shows the 30 s countdown. Cancel hides it, no restart is
+    ' asked, monitoring resumes and the miner is restarted instead. Let run, the restart is asked once, though a second
+    ' GPU is dead too.
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub ComputerRestart_CanceledRestartsMinerInstead_AcceptedAskedOnce(ByVal cancel As Boolean)
         Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
-        Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "SickDeadGPURestartType=1" & vbLf, "gpu1=dead")
+        Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "SickDeadGPURestartType=1" & vbLf, If(cancel, "gpu1=dead", "gpu0=dead" & vbLf & "gpu1=dead"))
             AssertLog(run, "Preparing to perform computer restart in 30 seconds...")
-            Assert.True(CGWatcherRun.WaitFor(Function() Find("^&Cancel$").Length > 0, 5))
-            Exec("xdotool", "mousemove --window " & Find("^&Cancel$")(0) & " 10 10 click 1")
-            AssertLog(run, "Restart canceled by user.", 5)
-            AssertLog(run, "User canceled computer restart; restarting miner to resolve DEAD GPU1 issue...", 5)
-            AssertLog(run, "Monitor check aborted after restart initiated: Sick or dead device.", 30)
-            Assert.DoesNotContain("shutdown", RequestsSince(before))
+            If cancel Then
+                Assert.True(CGWatcherRun.WaitFor(Function() Find("^&Cancel$").Length > 0, 5))
+                Exec("xdotool", "mousemove --window " & Find("^&Cancel$")(0) & " 10 10 click 1")
+                AssertLog(run, "Restart canceled by user.", 5)
+                AssertLog(run, "User canceled computer restart; restarting miner to resolve DEAD GPU1 issue...", 5)
+                AssertLog(run, "Monitor check aborted after restart initiated: Sick or dead device.", 30)
+                Assert.DoesNotContain("shutdown", RequestsSince(before))
+            Else
+                AssertLog(run, "Attempting to restart computer, initiated CGWatcher is restarting your computer as you requested because GPU0", 40)
+                Thread.Sleep(5000)
+                Assert.Single(Regex.Matches(run.FileText("cgwatcher.log"), "Preparing to perform computer restart"))
+                Assert.Single(Regex.Matches(RequestsSince(before), "shutdown /r"))
+            End If
         End Using
     End Sub
 
