@@ -13,6 +13,12 @@ Public Class CGWatcherRun
     Public Proc As Process
     Friend Shared ReadOnly Root As String = FindRoot()
 
+    ''' <summary>What the stand-in shutdown program has recorded so far ("" before its first request).</summary>
+    Friend Shared Function ShutdownRequests() As String
+        Dim log As String = Path.Combine(Root, "stubs", "shutdown", "requests.log")
+        Return If(File.Exists(log), File.ReadAllText(log), "")
+    End Function
+
     Private Shared Function FindRoot() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(d, "CGWatcher.sln"))

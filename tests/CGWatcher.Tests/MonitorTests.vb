@@ -108,20 +108,15 @@ Public Class MonitorTests
         End Using
     End Sub
 
-    Private Shared Function RequestsLog() As String
-        Return Path.Combine(CGWatcherRun.Root, "stubs", "shutdown", "requests.log")
-    End Function
-
-    Private Shared Function RequestsSince(ByVal length As Long) As String
-        If Not File.Exists(RequestsLog()) Then Return ""
-        Return File.ReadAllText(RequestsLog()).Substring(CInt(length))
+    Private Shared Function RequestsSince(ByVal length As Integer) As String
+        Return CGWatcherRun.ShutdownRequests().Substring(length)
     End Function
 
     ' Jobs 5 and 10: the hashrate stays under the cutoff (100 Mh/s) past the grace period and the setting restarts the
     ' computer: frmShutdown counts down 10 s with its message, then Windows' restart program (the stand-in) is asked.
     <Fact>
     Public Sub LowHashrate_ComputerRestartCountsDownThenAsksShutdown()
-        Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
+        Dim before As Integer = CGWatcherRun.ShutdownRequests().Length
         Using run As CGWatcherRun = Start("HashRateRestart=True" & vbLf & "HashRateType=1" & vbLf & "HashRateCutoff=100" & vbLf &
                                           "HashRateCounter=2" & vbLf & "HashrateCutoffRestartType=1" & vbLf, "hashrate_factor=0.01")
             AssertLog(run, "but am inside the miner's startup grace period", 20)
@@ -143,7 +138,7 @@ Public Class MonitorTests
     <InlineData(True)>
     <InlineData(False)>
     Public Sub ComputerRestart_CanceledRestartsMinerInstead_AcceptedAskedOnce(ByVal cancel As Boolean)
-        Dim before As Long = If(File.Exists(RequestsLog()), New FileInfo(RequestsLog()).Length, 0)
+        Dim before As Integer = CGWatcherRun.ShutdownRequests().Length
         Using run As CGWatcherRun = Start("AutoRestart=True" & vbLf & "SickDeadGPURestartType=1" & vbLf, If(cancel, "gpu1=dead", "gpu0=dead" & vbLf & "gpu1=dead"))
             AssertLog(run, "Preparing to perform computer restart in 30 seconds...")
             If cancel Then

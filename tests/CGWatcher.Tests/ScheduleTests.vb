@@ -28,11 +28,6 @@ Public Class ScheduleTests
         Return (text.Length - text.Replace(part, "").Length) \ part.Length
     End Function
 
-    Private Shared Function ShutdownRequests() As String
-        Dim log As String = Path.Combine(CGWatcherRun.Root, "stubs", "shutdown", "requests.log")
-        Return If(File.Exists(log), File.ReadAllText(log), "")
-    End Function
-
     <Fact>
     Public Sub StartUp_LoadsScheduleIni_GivesFreeIDs_IgnoresUnknownNames_RunOnceActionIsRemovedAndFileSaved()
         Using run As New CGWatcherRun()
@@ -62,7 +57,7 @@ Public Class ScheduleTests
     <Fact>
     Public Sub EachActionKind_RunsAgainstStandInMiner_AndComputerActionsReachShutdownStandIn()
         Dim port As Integer = CGWatcherRun.FreePort()
-        Dim requestsBefore As Integer = ShutdownRequests().Length
+        Dim requestsBefore As Integer = CGWatcherRun.ShutdownRequests().Length
         Using run As New CGWatcherRun()
             run.WriteProfile(port, "-o stratum+tcp://127.0.0.1:3334 -u w2 -p x")
             File.AppendAllText(Path.Combine(run.Dir, "profiles.dat"), "[Profile2]" & vbLf & "ID = 2" & vbLf & "Name = Second" & vbLf &
@@ -85,7 +80,7 @@ Public Class ScheduleTests
             Next
             Assert.True(File.Exists(Path.Combine(run.Dir, "ran.txt")))
             Thread.Sleep(1000)
-            Dim requests As String = ShutdownRequests().Substring(requestsBefore)
+            Dim requests As String = CGWatcherRun.ShutdownRequests().Substring(requestsBefore)
             Assert.Contains("shutdown /s /t 30 /c CGWatcher is shutting down your computer as scheduled /f", requests)
             Assert.Contains("shutdown /r /t 0 /c CGWatcher is restarting your computer as scheduled /f", requests)
         End Using
