@@ -1,5 +1,4 @@
 Imports System.Security.Cryptography
-Imports System.Net.WebClient
 
 Module Main
 

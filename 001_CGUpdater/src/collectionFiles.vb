@@ -79,14 +79,14 @@ Friend Class collectionFiles
 	Friend ReadOnly Property TotalProgress() As Integer
 		Get
 			
-			Dim l As Integer
+			Dim lngTotal As Integer
 			Dim i As Integer
 			
 			For i = 0 To Count - 1
-				l = l + Item(i).Progress
+				lngTotal = lngTotal + Item(i).Progress
 			Next 
 			
-			Return l
+			Return lngTotal
 			
 		End Get
 	End Property
