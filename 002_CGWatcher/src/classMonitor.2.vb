@@ -16,21 +16,18 @@ Imports System.Management
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports Microsoft.Win32
-Imports OpenHardwareMonitor.Hardware
 Imports System.Windows.Forms.DataVisualization
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Security.Principal
 Imports System.Globalization.CultureInfo
-Imports AMS.Profile
 
 Partial Class classMonitor
     Friend OVERHEAT_BREAK_ON_READONLY_ACCESS As Integer = 10
-    Private am As Integer
-    Private at As Long
-    Private aw As Integer
-    Private ax As Integer
-    Private ay As Integer
-    Private be As Integer
+    Private LastCheckIdleSeconds As Long
+    Private LastHashrateNoticeProcessID As Integer
+    Private LastPerXHoursNoticeProcessID As Integer
+    Private LastShareCountNoticeProcessID As Integer
+    Private LowHashrateCheckCount As Integer
 
     ''' <summary>
     ''' Returns False only after a miner or computer restart was attempted, so the caller can tell a
@@ -39,7 +36,7 @@ Partial Class classMonitor
     Function CheckHashRate() As Boolean
         Dim hr As Double
         Dim HashRateCutoffQualified_Khs As Double
-        Dim hrPerDevice As String = ""
+        Dim totalHashrateString As String = ""
         Dim totalAvgHr As Double
         ' Any runtime error is logged and reported as True, so a failed check never counts as a
         ' restart.
@@ -85,71 +82,71 @@ Partial Class classMonitor
                 ' Counts checks in a row that were below the cutoff after the grace period. A
                 ' restart needs HashrateRefreshCount of them. For example, 3 checks at a 30 second
                 ' interval is the "90 seconds" in the message.
-                be += 1
-                If Monitor.HashRateRestart AndAlso be >= Monitor.HashrateRefreshCount Then
-                    hrPerDevice = Miner.HashrateTotalString
+                LowHashrateCheckCount += 1
+                If Monitor.HashRateRestart AndAlso LowHashrateCheckCount >= Monitor.HashrateRefreshCount Then
+                    totalHashrateString = Miner.HashrateTotalString
                     Monitor.RestartCount += 1
                     ' Only the total hashrate string is captured here, and it is shown in every
                     ' message below.
                     If HashrateCutoffRestartItem = MonitorRestartItemType.RestartComputer Then
                         If Miner.HashMethod = MinerHashMethod.Scrypt Then
-                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " (" & hrPerDevice & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
+                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " (" & totalHashrateString & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
                             Call Log(Monitor.LastRestartReason & " Attempting to restart computer...")
                             If PerformComputerRestart(10, Monitor.LastRestartReason) Then
-                                formMainInstance.ShowAlert("Computer restarted after " & hrPerDevice & " hashrate fell below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " scrypt cutoff", 5, AlertTypes.NeutralAlert)
+                                formMainInstance.ShowAlert("Computer restarted after " & totalHashrateString & " hashrate fell below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " scrypt cutoff", 5, AlertTypes.NeutralAlert)
                             Else
-                                formMainInstance.ShowAlert("User canceled restart computer after " & hrPerDevice & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
+                                formMainInstance.ShowAlert("User canceled restart computer after " & totalHashrateString & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
                             End If
                         Else
-                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " (" & hrPerDevice & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
+                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " (" & totalHashrateString & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
                             Call Log(Monitor.LastRestartReason & " Attempting to restart computer...")
                             If PerformComputerRestart(10, Monitor.LastRestartReason) Then
-                                formMainInstance.ShowAlert("Computer restarted after " & hrPerDevice & " hashrate fell below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " sha256 cutoff", 5, AlertTypes.NeutralAlert)
+                                formMainInstance.ShowAlert("Computer restarted after " & totalHashrateString & " hashrate fell below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " sha256 cutoff", 5, AlertTypes.NeutralAlert)
                             Else
-                                formMainInstance.ShowAlert("User canceled restart computer after " & hrPerDevice & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
+                                formMainInstance.ShowAlert("User canceled restart computer after " & totalHashrateString & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
                             End If
                         End If
                     Else
                         If Miner.HashMethod = MinerHashMethod.Scrypt Then
-                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " (" & hrPerDevice & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
+                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " (" & totalHashrateString & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
                             Call Log(Monitor.LastRestartReason & " Attempting to restart miner...")
                             If Miner.Restart(True, False, False, StartMinerMethod.MonitorStarted) Then
-                                formMainInstance.ShowAlert(Miner.Name & " restarted after " & hrPerDevice & " hashrate fell below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " scrypt cutoff", 5, AlertTypes.NeutralAlert)
+                                formMainInstance.ShowAlert(Miner.Name & " restarted after " & totalHashrateString & " hashrate fell below " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " scrypt cutoff", 5, AlertTypes.NeutralAlert)
                             Else
-                                formMainInstance.ShowAlert("Failed to restart miner after " & hrPerDevice & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
+                                formMainInstance.ShowAlert("Failed to restart miner after " & totalHashrateString & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
                             End If
                         Else
-                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " (" & hrPerDevice & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
+                            Monitor.LastRestartReason = "Total hashrate was below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " (" & totalHashrateString & ") for at least " & Monitor.HashrateRefreshCount * Monitor.Interval & " seconds."
                             Call Log(Monitor.LastRestartReason & " Attempting to restart miner...")
                             If Miner.Restart(True, False, False, StartMinerMethod.MonitorStarted) Then
-                                formMainInstance.ShowAlert(Miner.Name & " restarted after " & hrPerDevice & " hashrate fell below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " SHA256 cutoff", 5, AlertTypes.NeutralAlert)
+                                formMainInstance.ShowAlert(Miner.Name & " restarted after " & totalHashrateString & " hashrate fell below " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " SHA256 cutoff", 5, AlertTypes.NeutralAlert)
                             Else
-                                formMainInstance.ShowAlert("Failed to restart miner after " & hrPerDevice & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
+                                formMainInstance.ShowAlert("Failed to restart miner after " & totalHashrateString & " hashrate fell below cutoff", 5, AlertTypes.BadAlert)
                             End If
                         End If
                     End If
                     ' The counter starts over after any restart attempt, successful or not, so the
                     ' next restart needs a full run of low readings.
-                    be = 0
+                    LowHashrateCheckCount = 0
                     Return False
                 End If
             Else
                 ' The grace period message is logged once per miner process. The process ID is
                 ' stored after logging.
-                If Miner.ProcessID <> aw Then
+                If Miner.ProcessID <> LastHashrateNoticeProcessID Then
                     If Miner.HashMethod = MinerHashMethod.Scrypt Then
                         Call Log("Total hashrate is below Scrypt cutoff " & Monitor.HashRateCutoffScrypt & " " & Monitor.HashrateCutoffTypeStringScrypt & " (" & GetHashrateString(Miner.HashrateTotal) & "); but am inside the miner's startup grace period (Elapsed:" & Miner.ElapsedRunningTimeString & ";GracePeriod:" & FormatSeconds(Monitor.MinerStartGracePeriod) & ") so did not attempt to restart yet, but I will if the condition exists after the grace period expires.")
                     Else
                         Call Log("Total hashrate is below SHA256 cutoff " & Monitor.HashRateCutoff & " " & Monitor.HashrateCutoffTypeString & " (" & GetHashrateString(Miner.HashrateTotal) & "); but am inside the miner's startup grace period (Elapsed:" & Miner.ElapsedRunningTimeString & ";GracePeriod:" & FormatSeconds(Monitor.MinerStartGracePeriod) & ") so did not attempt to restart yet, but I will if the condition exists after the grace period expires.")
                     End If
-                    aw = Miner.ProcessID
+                    LastHashrateNoticeProcessID = Miner.ProcessID
                 End If
                 ' Low readings during the grace period do not build toward a restart.
-                be = 0
+                LowHashrateCheckCount = 0
             End If
         Else
             ' A single reading at or above the cutoff clears the run of low readings.
-            be = 0
+            LowHashrateCheckCount = 0
         End If
 
         Return True
@@ -166,7 +163,7 @@ ErrHandler:
     Function CheckRestartPerHours() As Boolean
         On Error GoTo ErrHandler
         If Not Miner.IsRunning Then Return True
-        If Miner.ProcessStartTime = Nothing OrElse Miner.ProcessStartTime = Nothing Then Return True
+        If Miner.ProcessStartTime = Nothing Then Return True
         If Not Monitor.PerXHoursRestart Or Monitor.PerXHoursHours <= 0 Then Return True
         ' Running time is counted in whole minutes and then converted to hours. For example, 90
         ' minutes gives 1.5.
@@ -186,9 +183,9 @@ ErrHandler:
             Else
                 ' As with the hashrate check, the grace period message is logged once per miner
                 ' process.
-                If Miner.ProcessID <> ax Then
+                If Miner.ProcessID <> LastPerXHoursNoticeProcessID Then
                     Log(Miner.Name & " has been continuously mining for " & RunningTime & " hour(s) and you've requested to restart after " & Monitor.PerXHoursHours & " hour(s); but am inside the miner's startup grace period (" & FormatSeconds(Monitor.MinerStartGracePeriod) & ") so did not attempt to restart yet, but I will if the condition exists after the grace period expires.")
-                    ax = Miner.ProcessID
+                    LastPerXHoursNoticeProcessID = Miner.ProcessID
                 End If
             End If
         End If
@@ -240,8 +237,7 @@ ErrHandler:
         If Monitor.ShareTotalsMinutes < 1 Then
             ShareTotalsMinutesString = FormatSeconds(Monitor.ShareTotalsMinutes * 60)
         Else
-            Dim ttt As Single = Monitor.ShareTotalsMinutes
-            ShareTotalsMinutesString = ttt.ToString & " minutes"
+            ShareTotalsMinutesString = Monitor.ShareTotalsMinutes.ToString & " minutes"
         End If
         If TimeSinceLastChange >= Monitor.ShareTotalsMinutes And Monitor.ShareTotalsRestart Then
             If Miner.ElapsedRunningTime > Monitor.MinerStartGracePeriod Then
@@ -252,8 +248,7 @@ ErrHandler:
                         ' Monitoring stays paused while the computer restart countdown runs. It is
                         ' resumed only in the cancel branch.
                         Monitor.Pause()
-                        If Monitor.PerformComputerRestart(RESTART_COMPUTER_COUNTDOWN_SECONDS, "CGWatcher is restarting your computer as you requested because " & CountTypeString & " shares have not changed for " & LastChangedDurationString & ", longer than the threshold of " & ShareTotalsMinutesString & ".") Then
-                        Else
+                        If Not Monitor.PerformComputerRestart(RESTART_COMPUTER_COUNTDOWN_SECONDS, "CGWatcher is restarting your computer as you requested because " & CountTypeString & " shares have not changed for " & LastChangedDurationString & ", longer than the threshold of " & ShareTotalsMinutesString & ".") Then
                             formMainInstance.ShowAlert("User canceled computer restart so I am setting share counts last-changed time to now so another restart won't be initiated unless shares still don't change for " & ShareTotalsMinutesString & " more", 20, AlertTypes.NeutralAlert)
                             ' After a cancel, both timestamps are moved to now so the full
                             ' threshold has to pass again before another restart is offered.
@@ -276,9 +271,9 @@ ErrHandler:
                     End If
                 End If
             Else
-                If Miner.ProcessID <> ay Then
+                If Miner.ProcessID <> LastShareCountNoticeProcessID Then
                     Log(CountTypeString & " shares have not changed for " & LastChangedDurationString & ", longer than the threshold of " & ShareTotalsMinutesString & ", but am inside the miner's startup grace period (Elapsed:" & Miner.ElapsedRunningTimeString & ";GracePeriod:" & FormatSeconds(Monitor.MinerStartGracePeriod) & ") so did not attempt to restart, but I will if the condition exists after the grace period expires.")
-                    ay = Miner.ProcessID
+                    LastShareCountNoticeProcessID = Miner.ProcessID
                 End If
             End If
         End If
@@ -295,8 +290,6 @@ ErrHandler:
     ''' True when it made no start attempt, and False after one.
     ''' </summary>
     Function CheckEnsuredMining() As Object
-        Dim Started As Boolean = False
-
         On Error GoTo ErrHandler
 
         ' Nothing to do while the miner is running or while a start, restart or stop is already

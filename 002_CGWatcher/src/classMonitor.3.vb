@@ -8,9 +8,9 @@ Partial Friend Class classMonitor
     ''' errors included, returns True.
     ''' </summary>
     Friend Function CheckMinerProcessStatus() As Boolean
-        ' Any error is logged and cleared at L0, and the check reports True as if the miner were
+        ' Any error is logged and cleared at ErrHandler, and the check reports True as if the miner were
         ' healthy.
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         'verifies that the ProcessID is present and the process wasn't closed outside CGW
         If Miner.ProcessID > 0 AndAlso Miner.IsProcessAlive(Miner.ProcessID) Then
@@ -74,7 +74,7 @@ Partial Friend Class classMonitor
 
         Return True
 
-L0:
+ErrHandler:
         Log("[D] Monitor.CheckMinerProcessStatus Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
         Return True

@@ -29,7 +29,7 @@ Partial Class classMonitor
         Dim currentIntensity As String = ""
         Dim restartResponse As String
         Dim actionInterval As Integer
-        Dim disableResponse As String = ""
+        Dim commandResponse As String = ""
         Dim hysteresis As Integer = 3
         Dim minimumIntensity As Integer
         Dim fallbackMinimum As Integer
@@ -168,7 +168,7 @@ Partial Class classMonitor
                             Gpu.TempOverheatStartTime = Nothing
 
                             ' Store start of temp cutoff
-                            If Gpu.TempCutoffStartTime = Nothing OrElse Gpu.TempCutoffStartTime = Nothing Then
+                            If Gpu.TempCutoffStartTime = Nothing Then
                                 ' Just starting
                                 Gpu.TempCutoffStartTime = Now
                                 actionInterval = 0
@@ -202,9 +202,9 @@ Partial Class classMonitor
                                 If actionInterval >= SecondsOfTempCutoffBeforeAction Then
 
                                     ' Disable the overheating GPU
-                                    disableResponse = Miner.DisableGPU(Gpu.ID, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-cutoff of " & Gpu.TempCutoff & "°C")
+                                    commandResponse = Miner.DisableGPU(Gpu.ID, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-cutoff of " & Gpu.TempCutoff & "°C")
 
-                                    If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                    If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
 
                                         Miner.LogEvent("GPU" & Gpu.ID & " (" & Gpu.Model & ") has been disabled for exceeding the temp-cutoff of " & Gpu.TempCutoff & "°C", False, False)
 
@@ -241,7 +241,7 @@ Partial Class classMonitor
                                 Gpu.TempCutoffStartTime = Nothing
 
                                 ' Store start of temp overheat
-                                If Gpu.TempOverheatStartTime = Nothing OrElse Gpu.TempOverheatStartTime = Nothing Then
+                                If Gpu.TempOverheatStartTime = Nothing Then
                                     ' Just starting
                                     Gpu.TempOverheatStartTime = Now
                                     ' Same timing as the cutoff branch: the first pass only starts
@@ -285,9 +285,9 @@ Partial Class classMonitor
                                                 ' Can't reduce any further
                                                 ' Disable GPU
 
-                                                disableResponse = Miner.DisableGPU(Gpu.ID, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C. I attempted to lower the intensity but have now reached " & minimumIntensity & " so am disabling the GPU until it returns to temp-target range.")
+                                                commandResponse = Miner.DisableGPU(Gpu.ID, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C. I attempted to lower the intensity but have now reached " & minimumIntensity & " so am disabling the GPU until it returns to temp-target range.")
 
-                                                If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                                If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
 
                                                     Miner.LogEvent("GPU" & Gpu.ID & " (" & Gpu.Model & ") was disabled after continuing to exceed overheat temperature even after reducing intensity to minimum value.", False, False)
 
@@ -310,9 +310,9 @@ Partial Class classMonitor
                                             Else
 
                                                 ' Reduce intensity below what it started by 1
-                                                disableResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C")
+                                                commandResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C")
 
-                                                If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                                If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
                                                     ' Intensity change successful
                                                     Gpu.TempOverheatStartTime = Nothing
                                                     ' Clearing the overheat timer makes each further
@@ -349,9 +349,9 @@ Partial Class classMonitor
                                                 currentIntensity = fallbackMinimum.ToString
                                             End If
 
-                                            disableResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C")
+                                            commandResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "due to temperature of " & Gpu.Temperature & "°C exceeding the set temp-overheat of " & Gpu.TempOverheat & "°C")
 
-                                            If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                            If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
                                                 ' Response OK
                                                 Gpu.IntensityLowered = True
                                                 Gpu.TempOverheatStartTime = Nothing
@@ -381,7 +381,7 @@ Partial Class classMonitor
                                     Gpu.TempCutoffStartTime = Nothing
 
                                     ' Store time we entered target temp range
-                                    If Gpu.TempTargetStartTime = Nothing OrElse Gpu.TempTargetStartTime = Nothing Then
+                                    If Gpu.TempTargetStartTime = Nothing Then
                                         ' Just starting
                                         Gpu.TempTargetStartTime = Now
                                         ' This branch is entered for any reading at or below
@@ -406,12 +406,12 @@ Partial Class classMonitor
                                             Log("[D] GPU" & Gpu.ID & " (" & Gpu.Model & ") temperature has returned to target range (" & Gpu.Temperature & "°C) after being disabled due to overheating. Attempting to re-enable...")
 
                                             ' Yes; re-enable it
-                                            disableResponse = Miner.EnableGPU(Gpu.ID, "because its temperature has returned to the temp-target range")
+                                            commandResponse = Miner.EnableGPU(Gpu.ID, "because its temperature has returned to the temp-target range")
 
                                             ' On failure OverheatDisabled stays True, and since
                                             ' the target timer is not cleared, the re-enable is
                                             ' tried again on each later pass in range.
-                                            If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                            If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
                                                 ' Re-enable successful
                                                 If Miner.HasFullAPIAccess Then Miner.LogEvent("GPU" & Gpu.ID & " was restarted after its temperature returned to below temp-target of " & Gpu.TempTarget & "°C", False, False)
                                                 Gpu.OverheatDisabled = False
@@ -473,9 +473,9 @@ Partial Class classMonitor
 
                                             Log("[D] GPU" & Gpu.ID & " (" & Gpu.Model & ") temperature has returned to target range (" & Gpu.Temperature & "°C) after intensity being lowered to " & Gpu.Intensity & " due to overheating. Increasing intensity to " & currentIntensity & "...")
 
-                                            disableResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "because its temperature has returned to the temp-target range.")
+                                            commandResponse = Miner.ChangeIntensity(Gpu.ID, currentIntensity, "because its temperature has returned to the temp-target range.")
 
-                                            If disableResponse.Length > 0 AndAlso (GetLeft(disableResponse, 1).ToUpper = "S" Or GetLeft(disableResponse, 1).ToUpper = "I") Then
+                                            If commandResponse.Length > 0 AndAlso (GetLeft(commandResponse, 1).ToUpper = "S" Or GetLeft(commandResponse, 1).ToUpper = "I") Then
                                                 ' ChangeIntensity successful
                                                 If currentIntensity.ToUpper = Gpu.OriginalIntensity.ToUpper Then
                                                     ' Intensity restored fully
@@ -494,17 +494,6 @@ Partial Class classMonitor
                                         '==================================================================================================================================================================================================================================================================================================
                                     Else
                                         ' Waiting for SecondsOfTempTargetBeforeAction
-                                        Dim notice = ""
-
-                                        If Gpu.IntensityLowered Then
-                                            notice = "its intensity was lowered"
-                                        Else
-                                            If Gpu.OverheatDisabled Then notice = "it was disabled"
-                                        End If
-
-                                        If notice <> "" Then
-                                        End If
-
                                     End If
                                 End If
                                 '==================================================================================================================================================================================================================================================================================================

@@ -6,7 +6,7 @@ Partial Class classMonitor
     Friend Function Check(Optional SkipIsMinerBusyCheck As Boolean = False) As Boolean
 
         ' Do not return. On error, resume.
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         ' Return True means the pass was skipped or ended after a restart was started; False means
         ' the checks ran to the end.
         Check = True
@@ -90,8 +90,7 @@ Partial Class classMonitor
             End If
 
             ' Check GPU temperatures.
-            Dim OverheatCount As Integer
-            OverheatCount = CheckGPUTemperatures()
+            CheckGPUTemperatures()
 
             ' Check for privilege loss. Will force-stop and restart the miner.
             If (APIAccessRestart = True) AndAlso (CheckForPrivilegeLoss() = False) Then
@@ -144,7 +143,7 @@ Partial Class classMonitor
                 Dim CheckTime As DateTime = DateAdd(DateInterval.Minute, OVERHEAT_BREAK_ON_READONLY_ACCESS, Miner.StoppedByOverheatTime)
                 If (CheckTime <= Now) Then
                     Log("I will now attempt to restart the miner after stopping it due to a device overheating...")
-                    If (Not Miner.StartMining(-1, True, StartMinerMethod.MonitorStarted, -1) = StartMiningResult.Success) Then
+                    If Miner.StartMining(-1, True, StartMinerMethod.MonitorStarted, -1) <> StartMiningResult.Success Then
                         Log("I was not able to restart the miner after stopping it due to a device overheating. Check that the active profile's settings are correct.")
                     End If
                     ' Cleared even when the start fails, so this branch never retries; only the
@@ -166,7 +165,7 @@ Partial Class classMonitor
 
         Return False ' Successful completion.
 
-L0:
+ErrHandler:
         ' This error handler resumes execution at the following code.
         Log("[D] Monitor.Check Error " & Err.Number & ": " & Err.Description & " (Resuming).")
         Err.Clear()

@@ -69,8 +69,8 @@ Partial Friend Class classMonitor
 #End Region
 
 #Region "Private Variables"
-    Private aq As Boolean
-    Private bf As Integer
+    Private LastCheckComputerWasIdle As Boolean
+    Private LastScheduleCheckProcessID As Integer
 #End Region
 
 #Region "Scheduler"
@@ -80,17 +80,14 @@ Partial Friend Class classMonitor
     ''' <returns>Boolean: True if successful, false otherwise.</returns>
     Friend Function CheckScheduledActions(Optional SkipScheduledActionID As Integer = -1) As Boolean
         If LastCheckTime = Nothing Then LastCheckTime = CGWATCHER_START_TIME
-        ' s0 must be read before LastCheckTime is overwritten. The window (s0, dtNow] is how time
-        ' and stop triggers fire exactly once. For example, with s0 at 10:00:00 and dtNow at
-        ' 10:00:30, a run time of 10:00:15 fires now. On the next check s0 is 10:00:30, so it does
+        ' PreviousCheckTime must be read before LastCheckTime is overwritten. The window (PreviousCheckTime, dtNow] is how time
+        ' and stop triggers fire exactly once. For example, with PreviousCheckTime at 10:00:00 and dtNow at
+        ' 10:00:30, a run time of 10:00:15 fires now. On the next check PreviousCheckTime is 10:00:30, so it does
         ' not fire again.
-        Dim s0 As DateTime = LastCheckTime
-        Dim s1 As String = ""
-        Dim i As Integer = -1
+        Dim PreviousCheckTime As DateTime = LastCheckTime
 
-        Dim bMinerStateChange As Boolean = False
         Dim bScheduleUpdateNeeded As Boolean = False
-        Dim firstRun As Boolean = True
+        Dim advanceIndex As Boolean = True
         Dim bContinue As Boolean = True
         Dim bSuccess As Boolean = True
         Dim MinerRestarted As Boolean = False
@@ -98,7 +95,6 @@ Partial Friend Class classMonitor
         Dim bStopAction As Boolean = False
         Dim bComputerIsIdle As Boolean
         Dim lIdleSeconds As Long = GetIdleSeconds()
-        Dim bIsIdleChangedFromPrevious As Boolean = False
 
 
         Dim lFrequencySeconds As Long
@@ -108,9 +104,9 @@ Partial Friend Class classMonitor
         Dim dtNow As DateTime
         Dim IdleExpectedByTime As DateTime
 
-        Dim ActionFailed As Integer = 0
+        Dim AttemptNumber As Integer = 0
 
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         dtNow = Now
         LastCheckTime = dtNow
@@ -121,10 +117,10 @@ Partial Friend Class classMonitor
 
         ' compare active miner to last, in case restart occurred
         isMinerRunning = Miner.IsRunning
-        ' bf holds the miner process ID seen by the previous check and starts at 0. A new positive
+        ' LastScheduleCheckProcessID holds the miner process ID seen by the previous check and starts at 0. A new positive
         ' ID counts as a restart only for these start methods, or for Resume when the miner is
         ' paused. This is what triggers re-applying persisted actions below.
-        If Miner.ProcessID <> bf Then
+        If Miner.ProcessID <> LastScheduleCheckProcessID Then
             If Miner.ProcessID > 0 Then
                 Select Case Miner.StartMethod
                     Case StartMethodType.Automatic, StartMethodType.Minimized, StartMethodType.Scheduled
@@ -146,7 +142,7 @@ Partial Friend Class classMonitor
         End If
         ' This must come after the comparison above. Otherwise the same restart would be detected
         ' on every check.
-        bf = Miner.ProcessID
+        LastScheduleCheckProcessID = Miner.ProcessID
 
         ' Idle state is sampled once per check and saved after the loop along with the idle
         ' seconds.
@@ -161,18 +157,18 @@ Partial Friend Class classMonitor
         Schedule.Sort()
 
         ' A While loop with a manual index is used instead of For Each because RemoveByID shrinks
-        ' the list during the loop. When an item is removed, firstRun is cleared so the index is
+        ' the list during the loop. When an item is removed, advanceIndex is cleared so the index is
         ' not advanced, and the item that moved into this slot is checked next.
         While scheduleIndex < Schedule.Count
             ' reset these flags
-            firstRun = True
+            advanceIndex = True
             bContinue = True
             bSuccess = True
             bRestartAction = False
             bStopAction = False
             bActionDue = False
 
-            ActionFailed = 0
+            AttemptNumber = 0
 
             ' get the next scheduled action in chronological order
             Dim tScheduledAction As classSchedule = Schedule.Item(scheduleIndex)
@@ -355,11 +351,11 @@ Partial Friend Class classMonitor
                             End If
                             ' A stale run time is moved forward before the window test below.
                             ' Otherwise a missed time would stay in the past and never fire.
-                            If tScheduledAction.NextRunTime < s0 Then
+                            If tScheduledAction.NextRunTime < PreviousCheckTime Then
                                 tScheduledAction.NextRunTime = tScheduledAction.GetNextRunTime(False)
                             End If
                             ' when action start time nears current time
-                            If tScheduledAction.NextRunTime > s0 AndAlso tScheduledAction.NextRunTime <= dtNow Then
+                            If tScheduledAction.NextRunTime > PreviousCheckTime AndAlso tScheduledAction.NextRunTime <= dtNow Then
                                 bContinue = True
                             ElseIf tScheduledAction.IsActive Then
                                 bContinue = bRestartAction
@@ -374,7 +370,7 @@ Partial Friend Class classMonitor
                     ' check stop time (really ought to use an event-based timer for this instead of polling)
                     If tScheduledAction.HasStopTime AndAlso (tScheduledAction.IsActive OrElse tScheduledAction.Action = ScheduleAction.SwitchProfile) Then
                         ' If the stop time passed, then we should stop here and also re-start accordingly
-                        If tScheduledAction.StopTime > s0 AndAlso tScheduledAction.StopTime <= dtNow Then
+                        If tScheduledAction.StopTime > PreviousCheckTime AndAlso tScheduledAction.StopTime <= dtNow Then
                             bStopAction = True
                             bContinue = True
                             bRestartAction = False
@@ -418,8 +414,7 @@ Partial Friend Class classMonitor
                                     ' miner is not running
                                     If tScheduledAction.StartMinerIfNotRunning Then
                                         ' start the miner
-                                        Dim scheduledaction As classSchedule = Schedule.Item(scheduleIndex)
-                                        Dim retStartMiner As Scheduler.SchedulerActionResult = Scheduler.ScheduleStartMiner(scheduledaction)
+                                        Dim retStartMiner As Scheduler.SchedulerActionResult = Scheduler.ScheduleStartMiner(tScheduledAction)
                                         If retStartMiner = Scheduler.SchedulerActionResult.Success Then
                                             Log("Scheduler: Miner started as requested to complete {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}.")
                                         ElseIf retStartMiner = Scheduler.SchedulerActionResult.Aborted Then
@@ -446,8 +441,7 @@ Partial Friend Class classMonitor
                                     ' miner is not running
                                     If tScheduledAction.StartMinerIfNotRunning Then
                                         ' start the miner
-                                        Dim scheduledaction As classSchedule = Schedule.Item(scheduleIndex)
-                                        Dim retStartMiner As Scheduler.SchedulerActionResult = Scheduler.ScheduleStartMiner(scheduledaction)
+                                        Dim retStartMiner As Scheduler.SchedulerActionResult = Scheduler.ScheduleStartMiner(tScheduledAction)
                                         If retStartMiner = Scheduler.SchedulerActionResult.Success Then
                                             Log("Scheduler: Miner started as requested to complete {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}.")
                                         ElseIf retStartMiner = Scheduler.SchedulerActionResult.Aborted Then
@@ -480,7 +474,7 @@ Partial Friend Class classMonitor
                     ' This is the attempt number used in the alert text. For example, two previous
                     ' failures give 3. It is at least 1 whenever the count is non-negative, so the
                     ' attempt suffix is always shown.
-                    ActionFailed = tScheduledAction.ConsecutiveFailCount + 1
+                    AttemptNumber = tScheduledAction.ConsecutiveFailCount + 1
 
                     If Not bStopAction Then
                         If bContinue = False Then
@@ -538,9 +532,9 @@ Partial Friend Class classMonitor
                             End If
                         End If
 
-                        Dim ht As String = ""
-                        If ActionFailed > 0 Then
-                            ht = " (" & GetNumberWord(ActionFailed) & " attempt)"
+                        Dim attemptText As String = ""
+                        If AttemptNumber > 0 Then
+                            attemptText = " (" & GetNumberWord(AttemptNumber) & " attempt)"
                         End If
 
                         ' Profile switches get debug log lines only. They produce no alerts here.
@@ -549,19 +543,19 @@ Partial Friend Class classMonitor
                                 ' stopping this scheduled action
                                 CGW.formMainInstance.ShowAlert("Scheduler preparing to stop scheduled action" & vbNewLine & _
                                                                 "{" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}" & vbNewLine & _
-                                                                "as requested" & ht, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
+                                                                "as requested" & attemptText, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
                                 Log("Scheduler: Preparing to stop {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "} scheduled action...")
                             ElseIf bRestartAction Then
                                 ' re-applying this action because it needs to persist and the miner restarted
                                 CGW.formMainInstance.ShowAlert("Scheduler preparing to re-apply scheduled action" & vbNewLine & _
                                                                 "{" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}" & vbNewLine & _
-                                                                "to persist after miner restart" & ht, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
+                                                                "to persist after miner restart" & attemptText, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
                                 Log("Scheduler: Preparing to re-apply {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "} scheduled action after a restart occurred...")
                             Else
                                 ' running action for the first time (or it was stopped and hasn't yet persisted over a miner restart)
                                 CGW.formMainInstance.ShowAlert("Scheduler preparing to run scheduled action" & vbNewLine & _
                                                                 "{" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}" & vbNewLine & _
-                                                                "as requested" & ht, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
+                                                                "as requested" & attemptText, 5, Global.CGWatcher.AlertTypes.ScheduleAlert)
                                 Log("Scheduler: Preparing to run {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "} scheduled action...")
                             End If
                         Else
@@ -620,7 +614,7 @@ Partial Friend Class classMonitor
                             ' remove non-repeat actions after they have been run
                             If tScheduledAction.RunOnce AndAlso (tScheduledAction.HasStopTime = False OrElse bStopAction) Then
                                 If Schedule.RemoveByID(tScheduledAction.ID) Then
-                                    firstRun = False
+                                    advanceIndex = False
                                 End If
                             End If
                         End If
@@ -635,8 +629,7 @@ Partial Friend Class classMonitor
 
                 ' set active state according to success of action
                 If bSuccess = False Then
-                    Dim tS As classSchedule = tScheduledAction
-                    tS.ConsecutiveFailCount = tS.ConsecutiveFailCount + 1
+                    tScheduledAction.ConsecutiveFailCount = tScheduledAction.ConsecutiveFailCount + 1
                     ' The consecutive count is only mentioned after the second failure in a row.
                     CGW.formMainInstance.ShowAlert("Unable to perform scheduled action" & IIf(tScheduledAction.ConsecutiveFailCount > 1, " (" & GetNumberWord(tScheduledAction.ConsecutiveFailCount) & " consecutive failure)", "") & vbNewLine & _
                                                 "{" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "}" & vbNewLine & _
@@ -644,8 +637,7 @@ Partial Friend Class classMonitor
                     tScheduledAction.IsActive = False
                     ' When the stop time is within the look-ahead window, the Failed flag is left
                     ' as it was because the action is about to end anyway.
-                    If tScheduledAction.HasStopTime AndAlso tScheduledAction.StopTime < IdleExpectedByTime Then
-                    Else
+                    If Not (tScheduledAction.HasStopTime AndAlso tScheduledAction.StopTime < IdleExpectedByTime) Then
                         If tScheduledAction.ConsecutiveFailCount >= Monitor.ScheduledActionFailThreshold Then
                             tScheduledAction.Failed = True
                             Log("Scheduler: scheduled action {" & tScheduledAction(ScheduledActionTriggerReason.ActionTriggered) & "} temporarily disabled after failing " & CStr(tScheduledAction.ConsecutiveFailCount) & " consecutive times. It will be re-enabled after the next miner restart, or you can re-enable it manually.")
@@ -665,11 +657,11 @@ Partial Friend Class classMonitor
             tScheduledAction = Nothing
             ' The index only advances when the current item stayed in the list. Advancing after a
             ' removal would skip the following action.
-            If firstRun Then scheduleIndex += 1
+            If advanceIndex Then scheduleIndex += 1
         End While
 
-        aq = bComputerIsIdle
-        at = GetIdleSeconds()
+        LastCheckComputerWasIdle = bComputerIsIdle
+        LastCheckIdleSeconds = GetIdleSeconds()
 
         If bScheduleUpdateNeeded Then
             CGW.formMainInstance.ReloadSchedule()
@@ -680,7 +672,7 @@ Partial Friend Class classMonitor
 
 ' Resume Next continues at the statement after the one that raised the error. A failing step
 ' inside the loop is logged and the remaining actions are still processed.
-L0:
+ErrHandler:
         Log("Monitor.CheckScheduledActions Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
         Resume Next
@@ -690,7 +682,7 @@ L0:
 
 #Region "WER Window"
     Friend Sub DisableWERUI()
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' The registry is left untouched when the monitor is not enabled.
         If AllowDisableWERUI = False Or Enabled = False Then Return
@@ -718,14 +710,14 @@ L0:
         Exit Sub
 
 ' Errors are logged and swallowed. The flag above stays unchanged when the write fails part way.
-L0:
+ErrHandler:
         Log("[D] Monitor.DisableWERUI Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
 
     End Sub
 
     Friend Sub RestoreWERUI()
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         If AllowDisableWERUI = False Or mvarWERUIDisabled = False Then Return
 
@@ -742,7 +734,7 @@ L0:
 
         Exit Sub
 
-L0:
+ErrHandler:
         Log("[D] Monitor.RestoreWERUI Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
 
@@ -751,7 +743,7 @@ L0:
 
 #Region "Lauch Monitor Utilities"
     Friend Function PerformComputerRestart(Optional ByVal Countdown As Integer = 30, Optional ByVal RestartReason As String = "CGWatcher is restarting your computer as you requested after a sick or dead GPU") As Boolean
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' The flag is cleared first so a cancel from an earlier countdown does not block this one.
         AbortShutdown = False
@@ -807,9 +799,8 @@ L0:
         End If
 
 ' The handler falls through to End Function, so an error returns False.
-L0:
-        Dim [eNum] As String = Err.Number & ": " & Err.Description
-        Log("Monitor.RestartComputer Error " & [eNum] & "! The computer may not have been restarted successfully.")
+ErrHandler:
+        Log("Monitor.RestartComputer Error " & Err.Number & ": " & Err.Description & "! The computer may not have been restarted successfully.")
         Err.Clear()
 
     End Function

@@ -676,7 +676,7 @@ Partial Friend Class classMonitor
         Dim intChanged As Integer = 0
         Dim intFailed As Integer = 0
 
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' A restarted miner runs its configured intensities again, so nothing is left to restore.
         If mvarIdleIntensityApplied AndAlso Miner.ProcessID <> mvarIdleIntensityProcessID Then
@@ -731,7 +731,7 @@ Partial Friend Class classMonitor
         End If
         Return
 
-L0:
+ErrHandler:
         Log("[D] Monitor.CheckAdjustIntensityOnIdle Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
     End Sub
@@ -795,7 +795,7 @@ L0:
     ''' the miner keeps mining its profile's pools.
     ''' </summary>
     Friend Sub CheckDonationMining()
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         If Miner.IN_START_MODE OrElse Miner.IN_RESTART_MODE OrElse Miner.IN_STOP_MODE Then Return
 
@@ -829,7 +829,7 @@ L0:
         formMainInstance.RefreshDonationMiningStatus()
         Return
 
-L0:
+ErrHandler:
         Log("[D] Monitor.CheckDonationMining Error " & Err.Number & ": " & Err.Description)
         Err.Clear()
     End Sub
@@ -904,7 +904,7 @@ L0:
     Private Sub LogSettingChange(ByVal Name As String, ByVal OldValue As Object, ByVal NewValue As Object)
         If Not WriteChangesToLog Then Return
         If Object.Equals(OldValue, NewValue) Then Return
-        Log("Setting changed: " & Name & " from " & CStr(OldValue.ToString) & " to " & CStr(NewValue.ToString) & ".")
+        Log("Setting changed: " & Name & " from " & OldValue.ToString & " to " & NewValue.ToString & ".")
     End Sub
 #End Region
 

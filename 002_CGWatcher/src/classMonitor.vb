@@ -3,7 +3,6 @@ Imports System.Threading
 Imports System.Diagnostics
 Imports System.Management
 Imports Newtonsoft.Json
-Imports AMS.Profile
 Imports System.Security.Cryptography
 Imports System.Runtime
 Imports System.Runtime.CompilerServices
@@ -23,7 +22,6 @@ Partial Friend Class classMonitor
         ' miner process and not on every poll.
         Static lastReportedFullAPIAccessProcessID As Integer
         Static lostFullAPIAccessNotificationIssued As Boolean
-        Static LostAPIAccessTimes As Integer
 
         On Error GoTo err_handler
 
@@ -66,9 +64,7 @@ Partial Friend Class classMonitor
                 lastReportedFullAPIAccessProcessID = Miner.ProcessID
               End If
             End If
-          ElseIf Not Miner.HasFullAPIAccess Then
-
-          Else : End If
+          End If
         Else ' we have no API access
           ' if: StartGracePeriod crossed, APIAccessRestart enabled and we had API access to the running process
           '     then restart the miner if API access was lost
@@ -83,7 +79,6 @@ Partial Friend Class classMonitor
               Else
                 formMainInstance.ShowAlert(Miner.Name & " failed to restart after API access lost", 5, AlertTypes.BadAlert)
               End If
-              LostAPIAccessTimes = 0
               Return False
             End If
           Else
@@ -101,7 +96,6 @@ Partial Friend Class classMonitor
               Else
                 formMainInstance.ShowAlert(Miner.Name & " failed to restart after API access failure", 5, AlertTypes.BadAlert)
               End If
-              LostAPIAccessTimes = 0
               Return False
             End If
           End If
@@ -127,7 +121,7 @@ err_handler:
         ' This is shared by both loops, so the grace-period notice is logged only for the first
         ' sick or dead device seen in each miner process.
         Static lastReportedProcessID As Integer = 0
-        Dim x, y As Integer
+        Dim x As Integer
 
         On Error GoTo err_handler
 
@@ -145,11 +139,7 @@ err_handler:
 
             ' Status is upper-cased and trimmed first, so values such as " sick" or "Dead" also
             ' match.
-            If (DeviceStatus = "SICK") Or (DeviceStatus = "DEAD") Then
-
-            Else : Continue For
-
-            End If
+            If DeviceStatus <> "SICK" AndAlso DeviceStatus <> "DEAD" Then Continue For
 
             ' The event fires only when the status differs from the device's last status. A device
             ' that stays sick across polls raises it once.
@@ -231,11 +221,7 @@ err_handler:
             DeviceStatus = DEVS(x).Status.ToUpper.Trim
             Dim blnDeviceStatusChanged As Boolean = DeviceStatusChanged(DEVS(x).MiningDeviceID, DeviceStatus)
 
-            If (DeviceStatus = "SICK") Or (DeviceStatus = "DEAD") Then
-
-            Else : Continue For
-
-            End If
+            If DeviceStatus <> "SICK" AndAlso DeviceStatus <> "DEAD" Then Continue For
 
             If blnDeviceStatusChanged Then
               GlobalEvents.OnSickDeadDevice(DEVS(x).MiningDeviceID)
