@@ -12,18 +12,6 @@ Partial Friend Class classMiner
 
 #Region "Enums and constants"
 
-    ''' <summary>
-    ''' Who started the miner, as printed in the report. The numbers equal StartMinerMethod's,
-    ''' because StartMethod holds StartMinerMethod values and frmMain compares them with these.
-    ''' </summary>
-    Friend Enum StartMethods
-        UnknownStart = 0
-        MonitorStart = 1
-        UserStart = 2
-        CGRemoteStart = 3
-        ScheduleStart = 4
-    End Enum
-
     ' API connection: a short connect timeout keeps the UI responsive when the miner is down.
     Private Const API_CONNECT_TIMEOUT_MS As Integer = 3000
     Private Const API_REPLY_TIMEOUT_MS As Integer = 5000
@@ -936,7 +924,7 @@ Partial Friend Class classMiner
         mvarIN_RESTART_MODE = True
         Try
             If UpdateStatus Then SetStatus("Restarting " & Name & "...")
-            Dim stopMethod As StopMinerMethod = CType(CInt(Initiator), StopMinerMethod)
+            Dim stopMethod As StopMinerMethod = CType(Initiator, StopMinerMethod)
             If Not StopMining(UpdateStatus, True, stopMethod, False, ForceKill OrElse KILL_PROCESS_DURING_RESTART) Then
                 Log("Restart of " & Name & " failed because the running process could not be stopped.")
                 Return False

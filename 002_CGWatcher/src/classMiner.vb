@@ -21,28 +21,26 @@ Partial Friend Class classMiner
         'Starts (or restarts) mining.
         Dim myMiner As New Process
         Dim success As Boolean
-        Dim batLoop As Integer = 0
+        Dim secondsWaited As Integer = 0
         Dim realArguments As String = ""
         Dim I As Integer = 1
-        Dim tempConfigFile As String = ""
+        Dim tempConfigContents As String = ""
         Dim configFilePath As String = ""
-        Dim batCmdContents As String = ""
+        Dim originalArguments As String = ""
         Dim realConfigFileContents As String = ""
         Dim realPath As String = ""
         Dim debugPath As String = IO.Path.GetDirectoryName(Application.ExecutablePath) & "\debug_config.txt"
         Dim debugConfig As String = ""
         Dim debugBatCmdPath As String = IO.Path.GetDirectoryName(Application.ExecutablePath) & "\debug_batcmd.txt"
-        Dim debugBatCmd As String = ""
+        Dim batFileWithVariables As String = ""
         Dim APIport As Integer
-        Dim waitForStartMethod As Integer = SECONDS_TO_WAIT_FOR_MINER_START
+        Dim waitForStartSeconds As Integer = SECONDS_TO_WAIT_FOR_MINER_START
         Dim starterProcessId As Integer = 0 'ID of the process we launch that will create the miner executable process
-        Dim debugFile As String
         Dim debugTempFile As String = ""
         Dim aborted As Boolean = False
         Dim usingTempConfig As Boolean = False
         Dim batFile As String = "" 'Contents of a .bat file
-        Dim minerDirectory As String = ""
-        Dim noPoolsSet As Boolean
+        Dim poolsSet As Boolean
 
         ' Default result, so each validation Exit Function below reports Failure without setting
         ' it again.
@@ -79,14 +77,12 @@ Partial Friend Class classMiner
             End If
         End If
 
-        minerDirectory = IO.Path.GetDirectoryName(FullFilePath)
         AutoLaunchPerformed = False
 
         ' With no config file object yet, create an empty one and derive the argument-applied copy
         ' from it, so later code can read api_port and Path without a null check.
         If ConfigFile Is Nothing Then
             ConfigFile = New classConfigFile
-            ArgumentedConfigFile = New classConfigFile
             ArgumentedConfigFile = Config.ApplyArgumentsToConfigFile(ConfigFile, Arguments, True, ProfileID)
         End If
 
@@ -94,7 +90,7 @@ Partial Friend Class classMiner
         configFilePath = ConfigFile.Path
         ' Original arguments with the config path inserted; used only for the "[REAL ARGUMENTS]"
         ' debug output.
-        batCmdContents = Config.InsertConfigFileIntoArguments(Arguments, "", "")
+        originalArguments = Config.InsertConfigFileIntoArguments(Arguments, "", "")
 
         realArguments = Arguments
         ' Padding with spaces lets "--scrypt " match even when the flag is the last argument.
@@ -154,11 +150,11 @@ Partial Friend Class classMiner
                 Exit Function
             End Try
 
-            tempConfigFile = Config.ReplaceVariables(realConfigFileContents)
+            tempConfigContents = Config.ReplaceVariables(realConfigFileContents)
 
             ' SaveToFile returns an empty string on success; any other text means the temp config
             ' could not be written.
-            If SaveToFile(Config.TEMP_CONFIG_FILE, tempConfigFile) = "" Then
+            If SaveToFile(Config.TEMP_CONFIG_FILE, tempConfigContents) = "" Then
                 'Config vars were replaced and written to temp file
                 ProfileLoad(ProfileID, 0, True, True)
             Else
@@ -177,7 +173,7 @@ Partial Friend Class classMiner
                 ArgumentedConfigFile.EnableAPI(True)
             End If
 
-            'Save everything to tempConfigFile
+            'Save everything to the temp config file
             ArgumentedConfigFile.Save(Config.TEMP_CONFIG_FILE, False, True, False, True)
 
             ' Points the miner at the temp config, which has variables replaced and arguments
@@ -196,7 +192,7 @@ Partial Friend Class classMiner
         If IsBatCmdPath Then
             'Will be starting via .bat or .cmd
 
-            waitForStartMethod = waitForStartMethod * 2
+            waitForStartSeconds = waitForStartSeconds * 2
 
             'Create temporary .bat/.cmd file
             realPath = IO.Path.GetDirectoryName(FullFilePath) & "\temp_" & IO.Path.GetFileName(FullFilePath)
@@ -211,10 +207,10 @@ Partial Friend Class classMiner
             End Try
 
             'Replace variables in batch file contents
-            debugBatCmd = Config.ReplaceVariables(batFile)
+            batFileWithVariables = Config.ReplaceVariables(batFile)
 
             'Save batFile with variables replaced to temporary .bat file
-            If SaveToFile(realPath, debugBatCmd) <> "" Then
+            If SaveToFile(realPath, batFileWithVariables) <> "" Then
                 'Failed to save
                 Log("[D] Miner.StartMining unable to save ." & Extension.ToLower & " file '" & FullFilePath & "' as temp ." & Extension.ToLower & " file '" & realPath & "'! Ensure I have correct permissions to write to this directory.")
                 formMainInstance.ShowAlert("Start mining failed: unable to create temporary ." & Extension.ToLower & " file! Ensure I have write permissions to " & Path.GetDirectoryName(realPath) & ".", 10, AlertTypes.BadAlert)
@@ -240,12 +236,12 @@ Partial Friend Class classMiner
             debugConfig = "// Configuration at miner start on " & FormatDateTime(Now, DateFormat.GeneralDate) & _
                 vbCrLf & vbCrLf & "// [USED ARGUMENTS]" & vbCrLf & RemovePoolsFromArguments(realArguments) & vbCrLf & vbCrLf & "// [USED CONFIG FILE: " & _
                 Config.TEMP_CONFIG_FILE & "]" & vbCrLf & vbCrLf & OpenAndReadFile(Config.TEMP_CONFIG_FILE) & vbCrLf & vbCrLf & vbCrLf & _
-                "// [REAL ARGUMENTS]" & vbCrLf & batCmdContents & vbCrLf & vbCrLf & "// [REAL CONFIG FILE: " & configFilePath & "]" & vbCrLf & vbCrLf & realConfigFileContents
+                "// [REAL ARGUMENTS]" & vbCrLf & originalArguments & vbCrLf & vbCrLf & "// [REAL CONFIG FILE: " & configFilePath & "]" & vbCrLf & vbCrLf & realConfigFileContents
         Else
             debugConfig = "// Configuration at miner start on " & FormatDateTime(Now, DateFormat.GeneralDate) & _
               vbCrLf & vbCrLf & "// [USED ARGUMENTS]" & vbCrLf & realArguments & vbCrLf & vbCrLf & "// [USED CONFIG FILE: " & _
               Config.TEMP_CONFIG_FILE & "]" & vbCrLf & vbCrLf & "(none)" & vbCrLf & vbCrLf & vbCrLf & _
-              "// [REAL ARGUMENTS]" & vbCrLf & batCmdContents & vbCrLf & vbCrLf & "// [REAL CONFIG FILE: " & configFilePath & "]" & vbCrLf & vbCrLf & "(none)"
+              "// [REAL ARGUMENTS]" & vbCrLf & originalArguments & vbCrLf & vbCrLf & "// [REAL CONFIG FILE: " & configFilePath & "]" & vbCrLf & vbCrLf & "(none)"
         End If
 
         'Let's log the config file
@@ -254,7 +250,7 @@ Partial Friend Class classMiner
         Catch ex As Exception
             Log("[D] Unable to save config file at miner start to debug_config.txt [" & GetExceptionText(ex) & "].")
             Try
-                SaveToFile(debugPath, "An error occurred reading in the config file at miner start, so it cannot be displayed here." & vbNewLine & "Used Arguments: " & realArguments & vbNewLine & "Real Arguments: " & batCmdContents & vbNewLine & "Used Config File: " & Config.TEMP_CONFIG_FILE & "Real Config File: " & ArgumentedConfigFile.Path)
+                SaveToFile(debugPath, "An error occurred reading in the config file at miner start, so it cannot be displayed here." & vbNewLine & "Used Arguments: " & realArguments & vbNewLine & "Real Arguments: " & originalArguments & vbNewLine & "Used Config File: " & Config.TEMP_CONFIG_FILE & "Real Config File: " & ArgumentedConfigFile.Path)
             Catch
             End Try
         End Try
@@ -270,7 +266,7 @@ Partial Friend Class classMiner
                 batCmd = True
                 ' Doubled only when the wrapper file was actually created; if creation fails, the
                 ' exe is started directly with the "2>" argument.
-                waitForStartMethod = waitForStartMethod * 2
+                waitForStartSeconds = waitForStartSeconds * 2
                 'Change FullFilePath to batPath
                 realPath = tmpBatCmd
                 Log("[D] Miner.StartMining created temporary batch file '" & realPath & "' to accommodate  2> argument.")
@@ -297,8 +293,7 @@ Partial Friend Class classMiner
                 'Delete debug batch/cmd file if it exists
                 If File.Exists(debugBatCmdPath) Then File.Delete(debugBatCmdPath)
             Catch ex As Exception
-                debugFile = ex.Message.ToString
-                Log("[D] Miner.DeleteDebugBatCmd Exception: " & debugFile)
+                Log("[D] Miner.DeleteDebugBatCmd Exception: " & ex.Message)
             End Try
         End If
 
@@ -423,9 +418,9 @@ Partial Friend Class classMiner
                 SetStatus("Waiting for " & Extension & " file to launch miner... ")
                 ShowCancelWaitForStart()
                 ' Each iteration that finds no miner waits about one second, so this allows
-                ' roughly waitForStartMethod seconds. The wait ends early on cancel or when the
+                ' roughly waitForStartSeconds seconds. The wait ends early on cancel or when the
                 ' batch process exits.
-                For I = 1 To waitForStartMethod
+                For I = 1 To waitForStartSeconds
                     If LoadNewMinerProcess(startedAt) Then
                         'Success
                         myMiner = Process.GetProcessById(ProcessID)
@@ -444,10 +439,10 @@ Partial Friend Class classMiner
                     End If
 
                 Next
-                If minerName = "" Then Log("[D] Miner.StartMining : " & Extension.ToUpper & " did not launch miner executable within " & waitForStartMethod & " seconds.")
+                If minerName = "" Then Log("[D] Miner.StartMining : " & Extension.ToUpper & " did not launch miner executable within " & waitForStartSeconds & " seconds.")
             Else
                 ' An Id of 0 or less gives no process to follow, so this polls LoadNewMinerProcess
-                ' for up to waitForStartMethod seconds.
+                ' for up to waitForStartSeconds seconds.
                 If myMiner.Id <= 0 Then
                     'Process.Start returned True but without a valid ID
                     Log("[D] " & Name & " Process.Start returned true, but returned " & myMiner.Id & " as Process.ID!")
@@ -455,7 +450,7 @@ Partial Friend Class classMiner
 
                     Dim waitCount As Integer = 0
                     ShowCancelWaitForStart()
-                    For waitCount = 1 To waitForStartMethod
+                    For waitCount = 1 To waitForStartSeconds
                         SetStatus("Waiting to load new miner process... " & waitCount & " sec")
                         If LoadNewMinerProcess(startedAt) Then
                             Try
@@ -471,8 +466,8 @@ Partial Friend Class classMiner
                             If CancelWaitForStart Then Exit For
                         End If
                     Next
-                    If waitCount > waitForStartMethod Then
-                        Log("[D] Miner.StartMining..LoadNewMinerProcess failed after " & waitForStartMethod & " seconds! It's not looking good, sir.")
+                    If waitCount > waitForStartSeconds Then
+                        Log("[D] Miner.StartMining..LoadNewMinerProcess failed after " & waitForStartSeconds & " seconds! It's not looking good, sir.")
                     End If
                 Else
                     'The normal workflow
@@ -495,18 +490,18 @@ Partial Friend Class classMiner
                 Log("[D] Waiting for " & Name & " to initialize API. Process " & ProcessID & " alive=" & IsProcessAlive(ProcessID) & ", minerid=" & myMiner.Id & IIf(batCmd, ", " & Extension & " id=" & BatchProcessID, "") & ".")
                 Wait(1)
 
-                ' batLoop counts seconds waited. It drives the threshold, the timeout and the
+                ' secondsWaited counts seconds waited. It drives the threshold, the timeout and the
                 ' ten-second log throttle below.
-                batLoop = 1 'Starting at 1 second, after Wait(1)
+                secondsWaited = 1 'Starting at 1 second, after Wait(1)
 
                 'Check if we have pool arguments (if not, we will get stuck at a prompt and this needs to be detected)
 
                 If Config.GetPoolCount(ArgumentedConfigFile, realArguments, ProfileID, ExecutablePath) = 0 Then
                     'You'll see this message if an arguments path is used with no pools set
-                    noPoolsSet = False
+                    poolsSet = False
                     Log("No pools set in config file or arguments! If I need to restart the miner it will be stuck at prompt until you manually enter this information. Putting this into the config file or arguments is highly recommended to ensure continuous mining.")
                 Else
-                    noPoolsSet = True
+                    poolsSet = True
                 End If
 
                 ShowCancelWaitForStart()
@@ -542,17 +537,17 @@ Partial Friend Class classMiner
                 Application.DoEvents()
 
                 ' A StartupThresholdSeconds of 0 disables this limit.
-                If StartupThresholdSeconds > 0 AndAlso batLoop > StartupThresholdSeconds Then
+                If StartupThresholdSeconds > 0 AndAlso secondsWaited > StartupThresholdSeconds Then
                     'Waited too long for startup, assuming problem needing restart
                     SetStatus("Miner start threshold met, killing process...")
 
                     'Try to kill it (needed for multiple crashes at start that continuously produce new process IDs)
-                    Dim strtAttempt As Integer = 1
+                    Dim killAttempt As Integer = 1
                     ' The Id is captured before killing, so each attempt can check whether that
                     ' process is gone. KillMyPreviousMinerInstances is retried up to ten times,
                     ' about one second apart.
-                    Dim xProcessId As Integer = myMiner.Id
-                    For strtAttempt = 1 To 10
+                    Dim stuckProcessId As Integer = myMiner.Id
+                    For killAttempt = 1 To 10
                         Try
                             KillMyPreviousMinerInstances()
                             Wait(1)
@@ -560,14 +555,14 @@ Partial Friend Class classMiner
                             'No processes are associated with current MinerFileName (because process does not match expected).
                         End Try
 
-                        If xProcessId = 0 OrElse Not IsProcessAlive(xProcessId) Then Exit For
-                        If strtAttempt > 1 Then SetStatus("Start threshold met, killing process (" & GetNumberWord(strtAttempt) & " attempt)...")
+                        If stuckProcessId = 0 OrElse Not IsProcessAlive(stuckProcessId) Then Exit For
+                        If killAttempt > 1 Then SetStatus("Start threshold met, killing process (" & GetNumberWord(killAttempt) & " attempt)...")
                     Next
 
-                    If strtAttempt <= 10 Then
-                        Log("[D] Miner process " & xProcessId & " killed on " & GetNumberWord(strtAttempt) & " attempt.")
+                    If killAttempt <= 10 Then
+                        Log("[D] Miner process " & stuckProcessId & " killed on " & GetNumberWord(killAttempt) & " attempt.")
                     Else
-                        Log("[D] Miner process " & xProcessId & " could not be killed in " & strtAttempt - 1 & " attempts!")
+                        Log("[D] Miner process " & stuckProcessId & " could not be killed in " & killAttempt - 1 & " attempts!")
                     End If
 
                     'Kill off and stop trying to start
@@ -597,9 +592,9 @@ Partial Friend Class classMiner
                         Exit Do
                     End If
                 Else
-                    If batLoop = 1 Then Log("[D] " & Name & " process is running using ProcessID " & ProcessID & ", expecting port " & rpcPort & ".")
+                    If secondsWaited = 1 Then Log("[D] " & Name & " process is running using ProcessID " & ProcessID & ", expecting port " & rpcPort & ".")
 
-                    SetStatus("Waiting for " & Name & " API to start... " & batLoop.ToString & " sec")
+                    SetStatus("Waiting for " & Name & " API to start... " & secondsWaited.ToString & " sec")
                     ' The API is checked only for a process matching the active profile.
                     ' RunPrivilegedCommand runs before HasAPIAccess is read.
                     If ProcessMatchesProfile(myMiner, ProfileID, False, True, False) Then
@@ -612,7 +607,7 @@ Partial Friend Class classMiner
                         Else
 
                             ' Logs only every tenth second to keep the log short while waiting.
-                            If batLoop Mod 10 = 0 Then Log("[D] " & Name & " running but without API access... waiting to check again.")
+                            If secondsWaited Mod 10 = 0 Then Log("[D] " & Name & " running but without API access... waiting to check again.")
 
                         End If
                     Else
@@ -645,7 +640,7 @@ Partial Friend Class classMiner
 
                 ' The timeout applies only when the pool count above was nonzero. For a direct exe
                 ' start, a dead process ends the wait at once.
-                If (batLoop > waitForStartMethod AndAlso noPoolsSet = True) OrElse (Not batCmd AndAlso Not IsProcessAlive(ProcessID)) Then
+                If (secondsWaited > waitForStartSeconds AndAlso poolsSet = True) OrElse (Not batCmd AndAlso Not IsProcessAlive(ProcessID)) Then
                     'Failed to load api in time
                     'If we did not have pool information, give the user's batch file more time
                     DumpDebugInfo()
@@ -664,7 +659,7 @@ Partial Friend Class classMiner
                     Exit Do
                 End If
 
-                batLoop = batLoop + 1
+                secondsWaited = secondsWaited + 1
             Loop
 
             ' Only a cancel counts as aborted; other exits keep success as set above.
@@ -697,7 +692,7 @@ Partial Friend Class classMiner
             ' A live process counts as started even without API access; success stays True in that
             ' case and the failed-start count is reset.
             If ProcessID > 0 AndAlso IsProcessAlive(ProcessID) Then
-                If ProcessID > 0 Then LastStartedProcessId = ProcessID
+                LastStartedProcessId = ProcessID
                 MyProcessID = ProcessID
 
                 If IsRunning AndAlso HasAPIAccess Then
