@@ -1,12 +1,9 @@
-Imports AMS.Profile
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports System.ComponentModel
 Imports System.IO
 Imports CGWatcher.CGRemote
-Imports CGWatcher.Extensions
-Imports OpenHardwareMonitor.Hardware
 Imports System.Management
 
 Partial Class frmMain
@@ -179,10 +176,10 @@ Partial Class frmMain
             chkHideNotifications.Checked = HIDE_NOTIFICATIONS
 
             'LAST_UPDATE_CHECK_TIME
-            Dim s As String = CGWatcher.GetSetting("CGWatcher", "LastUpdateCheckTime", Date.MinValue.ToString)
+            Dim strLastUpdateCheckTime As String = CGWatcher.GetSetting("CGWatcher", "LastUpdateCheckTime", Date.MinValue.ToString)
             ' Only a parsable date replaces LAST_UPDATE_CHECK_TIME. Otherwise the value already in
             ' memory stays.
-            If IsDate(s) Then CGWatcher.Update.LAST_UPDATE_CHECK_TIME = s
+            If IsDate(strLastUpdateCheckTime) Then CGWatcher.Update.LAST_UPDATE_CHECK_TIME = strLastUpdateCheckTime
 
             ' Clamped to 25..250 and always written back. For example, 10 becomes 25 and 500
             ' becomes 250.
@@ -276,7 +273,7 @@ Partial Class frmMain
             Monitor.HashRateRestart = CGWatcher.CBoolean(CGWatcher.GetSetting("Monitor", "HashRateRestart", False))
             Monitor.HashrateCutoffType = CType(CGWatcher.GetSetting("Monitor", "HashRateType", classMonitor.HashrateType.Mhs), classMonitor.HashrateType)
             Monitor.HashRateCutoff = CGWatcher.CSingle(CGWatcher.GetSetting("Monitor", "HashRateCutoff", 0))
-            Monitor.HashrateCutoffRestartItem = CType(CGWatcher.GetSetting("Monitor", "HashrateCutoffRestartType", 0), classMonitor.MonitorRestartItemType)
+            Monitor.HashrateCutoffRestartItem = CType(CGWatcher.GetSetting("Monitor", "HashrateCutoffRestartType", classMonitor.MonitorRestartItemType.RestartMiner), classMonitor.MonitorRestartItemType)
             Monitor.HashrateCutoffTypeScrypt = CType(CGWatcher.GetSetting("Monitor", "HashRateTypeScrypt", classMonitor.HashrateType.Mhs), classMonitor.HashrateType)
             Monitor.HashRateCutoffScrypt = CGWatcher.CSingle(CGWatcher.GetSetting("Monitor", "HashRateCutoffScrypt", 0))
 

@@ -9,8 +9,6 @@ Imports System.Drawing.Drawing2D
 Imports System.Math
 Imports System.Linq
 Imports System.Runtime.InteropServices
-Imports OpenHardwareMonitor.Hardware
-Imports CGWatcher.CGWatcherWebConnector
 Imports CGWatcher.CGRemote.RemoteModule
 Imports CGWatcher.Hardware
 Imports CGWatcher.Config
@@ -189,10 +187,10 @@ Partial Class frmMain
 
         'CGMINER
         'Prepare before loading profiles
-        Dim strCoinRefreshInterval As String = CStr(GetSetting("CGWatcher", "LastCoinsUpdate", Date.MinValue))
+        Dim strLastCoinsUpdate As String = CStr(GetSetting("CGWatcher", "LastCoinsUpdate", Date.MinValue))
         ' A stored value that is not a date falls back to Date.MinValue.
-        If IsDate(strCoinRefreshInterval) Then
-            Coins.LastUpdateTime = CDate(strCoinRefreshInterval)
+        If IsDate(strLastCoinsUpdate) Then
+            Coins.LastUpdateTime = CDate(strLastCoinsUpdate)
         Else
             Coins.LastUpdateTime = Date.MinValue
         End If
@@ -240,7 +238,7 @@ Partial Class frmMain
             If Miner.Instances > 1 Then
                 Log(Miner.Instances & " instances of " & Miner.Name & " found.")
             Else
-                Log("" & Miner.Name & " instance found.")
+                Log(Miner.Name & " instance found.")
             End If
         End If
         Refresh()

@@ -7,7 +7,6 @@ Imports System.Management
 Imports System.Environment
 Imports Newtonsoft.Json
 Imports System.Diagnostics.Process
-Imports CGWatcher.AMDDeviceAPI
 Imports CGWatcher.OpenCL.OpenCLModule
 Imports System.Globalization
 Imports System.Threading.Thread
@@ -32,7 +31,6 @@ Partial Friend Class frmMain
             Dim d As New UpdateReportWorkDelegate(AddressOf UpdateReportWork)
             Me.Invoke(d, New Object() {state})
         Else
-            Dim intGPUcount As Integer = 0
             Dim dtmNow As DateTime = Now
             Dim decSharesPerSecondAccepted As Single = 0.0
 
@@ -44,7 +42,7 @@ Partial Friend Class frmMain
 
             Dim strStatistics As String = ""
             Dim strMinerSection As String = ""
-            Dim strMinerSection2 As String = ""
+            Dim strWorkRatesSection As String = ""
             Dim strMonitorSection As String = ""
             Dim strProfilesSection As String = ""
             Dim strNetworkSection As String = ""
@@ -57,7 +55,7 @@ Partial Friend Class frmMain
             Dim intGPUindex As Integer
             Dim strGPUintensity As String
             Dim intPoolCount As Integer
-            Dim E2 As String = ""
+            Dim strMinerCoinSection As String = ""
             Dim MinerRunning As Boolean
             Dim strPreInsert As String = ""
             Dim strGPUoriginalIntensity As String
@@ -102,10 +100,10 @@ Partial Friend Class frmMain
                 strStatistics &= " Monitor enabled....................... " & Monitor.Enabled.ToString & vbCrLf
             End If
             strStatistics &= " Monitor interval...................... " & FormatSeconds(Monitor.Interval) & vbCrLf
-            ' #12:00:00 AM# is the default Date value (midnight of 1 January 0001), used here to
+            ' Date.MinValue (midnight of 1 January 0001) is the default Date value, used here to
             ' mean the monitor has never been started. The same sentinel marks never-set times
             ' throughout this method.
-            If Monitor.StartTime = #12:00:00 AM# Then
+            If Monitor.StartTime = Date.MinValue Then
                 If Monitor.Enabled Then
                     strStatistics &= " Current monitor start time............ N/A" & vbCrLf
                     strStatistics &= " Current monitor stop time............. N/A" & vbCrLf
@@ -126,12 +124,12 @@ Partial Friend Class frmMain
                 If Monitor.Enabled Then
                     strStatistics &= " Current monitor start time............ " & FormatDateTime(Monitor.StartTime, DateFormat.GeneralDate) & vbCrLf
                 Else
-                    If Monitor.StartTime <> #12:00:00 AM# Then
+                    If Monitor.StartTime <> Date.MinValue Then
                         strStatistics &= " Last monitor start time............... " & FormatDateTime(Monitor.StartTime, DateFormat.GeneralDate) & vbCrLf
                     Else
                         strStatistics &= " Last monitor start time............... N/A" & vbCrLf
                     End If
-                    If Monitor.Enabled = False And Monitor.StopTime <> #12:00:00 AM# Then
+                    If Monitor.Enabled = False And Monitor.StopTime <> Date.MinValue Then
                         strStatistics &= " Last monitor stop time................ " & FormatDateTime(Monitor.StopTime, DateFormat.GeneralDate) & vbCrLf
                     Else
                         strStatistics &= " Last monitor stop time................ N/A" & vbCrLf
@@ -218,15 +216,15 @@ Partial Friend Class frmMain
                 decSharesPerSecondRejected = Miner.RejectedShares / Miner.ElapsedRunningTime
                 decSharesPerSecondStale = Miner.StaleShares / Miner.ElapsedRunningTime
                 ' Work utility is only shown when the miner reported one.
-                If Miner.WorkUtilityHasValue = True Then strMinerSection2 &= " Work Utility (diff1 shares)........... " & FormatNumber(Miner.WorkUtility.ToString, 2) & "/minute" & vbCrLf
-                strMinerSection2 &= " Accepted work rate (utility).......... " & FormatNumber(decSharesPerSecondAccepted, 3) & "/sec (" & FormatNumber(decSharesPerSecondAccepted * 60, 3) & "/min)" & vbCrLf
-                strMinerSection2 &= " Rejected work rate.................... " & FormatNumber(decSharesPerSecondRejected, 3) & "/sec (" & FormatNumber(decSharesPerSecondRejected * 60, 3) & "/min)" & vbCrLf
-                strMinerSection2 &= " Stale work rate....................... " & FormatNumber(decSharesPerSecondStale, 3) & "/sec (" & FormatNumber(decSharesPerSecondStale * 60, 3) & "/min)" & vbCrLf
-                strMinerSection2 &= " Discarded work rate................... " & FormatNumber(decSharesPerSecondDiscarded, 3) & "/sec (" & FormatNumber(decSharesPerSecondDiscarded * 60, 3) & "/min)" & vbCrLf
+                If Miner.WorkUtilityHasValue = True Then strWorkRatesSection &= " Work Utility (diff1 shares)........... " & FormatNumber(Miner.WorkUtility.ToString, 2) & "/minute" & vbCrLf
+                strWorkRatesSection &= " Accepted work rate (utility).......... " & FormatNumber(decSharesPerSecondAccepted, 3) & "/sec (" & FormatNumber(decSharesPerSecondAccepted * 60, 3) & "/min)" & vbCrLf
+                strWorkRatesSection &= " Rejected work rate.................... " & FormatNumber(decSharesPerSecondRejected, 3) & "/sec (" & FormatNumber(decSharesPerSecondRejected * 60, 3) & "/min)" & vbCrLf
+                strWorkRatesSection &= " Stale work rate....................... " & FormatNumber(decSharesPerSecondStale, 3) & "/sec (" & FormatNumber(decSharesPerSecondStale * 60, 3) & "/min)" & vbCrLf
+                strWorkRatesSection &= " Discarded work rate................... " & FormatNumber(decSharesPerSecondDiscarded, 3) & "/sec (" & FormatNumber(decSharesPerSecondDiscarded * 60, 3) & "/min)" & vbCrLf
             Else
                 ' With no running time the rates block is empty, so the report shows no rate lines
                 ' at all.
-                strMinerSection2 = ""
+                strWorkRatesSection = ""
             End If
 
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -290,7 +288,7 @@ Partial Friend Class frmMain
             If MinerRunning = True Then
                 strMinerSection &= " Is donation mining.................... " & Miner.IsDonationMining.ToString & vbCrLf
                 If Miner.IsDonationMining Then
-                    strMinerSection &= " Donation mining duration.............. " & Miner.DonationMiningDurationString.ToString & vbCrLf
+                    strMinerSection &= " Donation mining duration.............. " & Miner.DonationMiningDurationString & vbCrLf
                 End If
                 strMinerSection &= " Process filename...................... " & Miner.RealProcessFilePath & vbCrLf
                 ' The profile ID stored with the miner may belong to a profile that has since been
@@ -311,7 +309,7 @@ Partial Friend Class frmMain
             strMinerSection &= " Miner start time...................... " & FormatDateTime(Miner.ProcessStartTime, DateFormat.GeneralDate) & vbCrLf
             ' The stop time is shown only once the miner has stopped and a stop time was recorded.
             ' Until then the duration is the live elapsed time rather than the last completed one.
-            If MinerRunning = True OrElse Miner.ProcessStopTime = #12:00:00 AM# OrElse Miner.ProcessStopTime = #12:00:00 AM# Then
+            If MinerRunning = True OrElse Miner.ProcessStopTime = Date.MinValue Then
                 strMinerSection &= " Miner stop time....................... N/A" & vbCrLf
                 strMinerSection &= " Mining duration....................... " & Miner.ElapsedRunningTimeString & vbCrLf
             Else
@@ -334,11 +332,11 @@ Partial Friend Class frmMain
             strMinerSection &= " Best share............................ " & Miner.BestShare.ToString & vbCrLf
             strMinerSection &= " New blocks............................ " & Miner.NewBlocks.ToString & vbCrLf
             strMinerSection &= " Found blocks.......................... " & Miner.FoundBlocks.ToString & vbCrLf
-            strMinerSection &= " Efficiency............................ " & FormatPercent(Miner.Efficiency).ToString & vbCrLf
+            strMinerSection &= " Efficiency............................ " & FormatPercent(Miner.Efficiency) & vbCrLf
             strMinerSection &= " Strategy.............................. " & Miner.Strategy & vbCrLf
-            ' E2 holds the second half of the miner section. It is joined directly after
+            ' strMinerCoinSection holds the second half of the miner section. It is joined directly after
             ' strMinerSection when the report text is assembled.
-            E2 = " Hash Method........................... " & Miner.HashMethodString & vbCrLf
+            strMinerCoinSection = " Hash Method........................... " & Miner.HashMethodString & vbCrLf
 
             Dim strMinerCoinSymbol As String = ""
 
@@ -354,18 +352,18 @@ Partial Friend Class frmMain
                 ' If the symbol is not in the coin list, the raw symbol is shown instead of a long
                 ' name.
                 If Coins.ItemBySymbol(strMinerCoinSymbol) IsNot Nothing Then
-                    E2 &= " Coin.................................. " & Coins.ItemBySymbol(strMinerCoinSymbol).LongName & vbCrLf
+                    strMinerCoinSection &= " Coin.................................. " & Coins.ItemBySymbol(strMinerCoinSymbol).LongName & vbCrLf
                 Else
-                    E2 &= " Coin.................................. " & strMinerCoinSymbol & vbCrLf
+                    strMinerCoinSection &= " Coin.................................. " & strMinerCoinSymbol & vbCrLf
                 End If
             End If
 
 
-            E2 &= " Current Block Time.................... " & CStr(Miner.CurrentBlockTime) & vbCrLf
-            E2 &= " Current Block Hash.................... " & Miner.CurrentBlockHash & vbCrLf
-            E2 &= " Current Block Difficulty.............. " & CStr(Miner.NetworkDifficulty) & vbCrLf
-            ' No line break here; the assembly line adds one after E2.
-            E2 &= " LongPoll.............................. " & Miner.LongPoll.ToString
+            strMinerCoinSection &= " Current Block Time.................... " & CStr(Miner.CurrentBlockTime) & vbCrLf
+            strMinerCoinSection &= " Current Block Hash.................... " & Miner.CurrentBlockHash & vbCrLf
+            strMinerCoinSection &= " Current Block Difficulty.............. " & CStr(Miner.NetworkDifficulty) & vbCrLf
+            ' No line break here; the assembly line adds one after strMinerCoinSection.
+            strMinerCoinSection &= " LongPoll.............................. " & Miner.LongPoll.ToString
 
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ': profile information
@@ -560,9 +558,9 @@ Partial Friend Class frmMain
 
             'get FPGAs
             Dim strFPGAs As String = ""
-            Dim strFPGAs2 As String = ""
-            Dim intCustomFpgas As Integer = 0
-            Dim intNonCustomFpgas As Integer = 0
+            Dim strASICs As String = ""
+            Dim intFPGACount As Integer = 0
+            Dim intASICCount As Integer = 0
 
 
 
@@ -572,7 +570,7 @@ Partial Friend Class frmMain
                     ' A customized device is classified by its custom device type, and any other
                     ' device by its detected type.
                     If (.Customized = False AndAlso .DeviceType = DeviceTypes.FPGADevice) OrElse (.Customized = True AndAlso .CustomDeviceType = DeviceTypes.FPGADevice) Then
-                        If intCustomFpgas < 10 Then
+                        If intFPGACount < 10 Then
                             strPreInsert = "."
                         Else
                             strPreInsert = ""
@@ -590,35 +588,35 @@ Partial Friend Class frmMain
                         strFPGAs &= "   -customized.......................... " & .Customized.ToString & " " & IIf(.Customized, "(" & .CustomItemName & " - " & .CustomFullName & ")", "") & vbCrLf
                         strFPGAs &= "   -device path......................... " & .DevicePath & vbCrLf
                         strFPGAs &= "   -info................................ " & vbCrLf & .GetInfo & vbCrLf
-                        intCustomFpgas += 1
+                        intFPGACount += 1
                     ElseIf (.Customized = False AndAlso .DeviceType = DeviceTypes.ASICDevice) OrElse (.Customized = True AndAlso .CustomDeviceType = DeviceTypes.ASICDevice) Then
-                        If intNonCustomFpgas < 10 Then
+                        If intASICCount < 10 Then
                             strPreInsert = "."
                         Else
                             strPreInsert = ""
                         End If
-                        strFPGAs2 &= "  ASIC" & intGPUindex & "................................" & strPreInsert & " " & .FullName & vbCrLf
-                        strFPGAs2 &= "   -miner ID............................ " & .MiningDeviceID & vbCrLf
-                        strFPGAs2 &= "   -status.............................. " & .Status & vbCrLf
-                        strFPGAs2 &= "   -hashrate............................ " & .MHScurrentString & vbCrLf
-                        strFPGAs2 &= "   -temperature......................... " & .Temperature & vbCrLf
-                        strFPGAs2 &= "   -temp1............................... " & .Temp1 & vbCrLf
-                        strFPGAs2 &= "   -temp2............................... " & .Temp2 & vbCrLf
-                        strFPGAs2 &= "   -baud................................ " & .Baud & vbCrLf
-                        strFPGAs2 &= "   -hidden.............................. " & .Hidden.ToString & vbCrLf
-                        strFPGAs2 &= "   -customized.......................... " & .Customized.ToString & " " & IIf(.Customized, "(" & .CustomItemName & " - " & .CustomFullName & ")", "") & vbCrLf
-                        strFPGAs2 &= "   -device path......................... " & .DevicePath & vbCrLf
-                        strFPGAs2 &= "   -info................................ " & vbCrLf & .GetInfo & vbCrLf
-                        intNonCustomFpgas += 1
+                        strASICs &= "  ASIC" & intGPUindex & "................................" & strPreInsert & " " & .FullName & vbCrLf
+                        strASICs &= "   -miner ID............................ " & .MiningDeviceID & vbCrLf
+                        strASICs &= "   -status.............................. " & .Status & vbCrLf
+                        strASICs &= "   -hashrate............................ " & .MHScurrentString & vbCrLf
+                        strASICs &= "   -temperature......................... " & .Temperature & vbCrLf
+                        strASICs &= "   -temp1............................... " & .Temp1 & vbCrLf
+                        strASICs &= "   -temp2............................... " & .Temp2 & vbCrLf
+                        strASICs &= "   -baud................................ " & .Baud & vbCrLf
+                        strASICs &= "   -hidden.............................. " & .Hidden.ToString & vbCrLf
+                        strASICs &= "   -customized.......................... " & .Customized.ToString & " " & IIf(.Customized, "(" & .CustomItemName & " - " & .CustomFullName & ")", "") & vbCrLf
+                        strASICs &= "   -device path......................... " & .DevicePath & vbCrLf
+                        strASICs &= "   -info................................ " & vbCrLf & .GetInfo & vbCrLf
+                        intASICCount += 1
                     End If
                 End With
             Next 'end of FPGA loop
             ' The FPGA entries collected in strFPGAs are listed under the FPGA count, and those in
-            ' strFPGAs2 under the ASIC count.
+            ' strASICs under the ASIC count.
             strHardwareSection &= " FPGA count............................. " & DEVS.DeviceTypeCount(DeviceTypes.FPGADevice, False).ToString & vbCrLf
             strHardwareSection &= strFPGAs
             strHardwareSection &= " ASIC count............................. " & DEVS.DeviceTypeCount(DeviceTypes.ASICDevice, False).ToString & vbCrLf
-            strHardwareSection &= strFPGAs2
+            strHardwareSection &= strASICs
 
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ': debug information
@@ -629,7 +627,7 @@ Partial Friend Class frmMain
             strDebugSection &= " CGWatcher executable path............. " & Application.ExecutablePath & vbCrLf
             strDebugSection &= " In administrator mode................. " & IsAdministrator.ToString & vbCrLf
             strDebugSection &= " Auto check for update................. " & CGWatcher.Update.AUTO_CHECK_FOR_UPDATE.ToString & vbCrLf
-            If CGWatcher.Update.LAST_UPDATE_CHECK_TIME <> #12:00:00 AM# Then
+            If CGWatcher.Update.LAST_UPDATE_CHECK_TIME <> Date.MinValue Then
                 strDebugSection &= " Last check for update time............ " & FormatDateTime(CGWatcher.Update.LAST_UPDATE_CHECK_TIME, DateFormat.GeneralDate) & vbCrLf
             Else
                 strDebugSection &= " Last check for update time............ unknown" & vbCrLf
@@ -652,13 +650,13 @@ Partial Friend Class frmMain
             If MinerRunning Then
                 strDebugSection &= " Miner launched by me.................. " & Miner.LaunchedByMe.ToString & vbCrLf
                 Select Case Miner.StartMethod
-                    Case Miner.StartMethods.MonitorStart
+                    Case StartMinerMethod.MonitorStarted
                         strDebugSection &= " Miner last started by................. Monitor" & vbCrLf
-                    Case Miner.StartMethods.UserStart
+                    Case StartMinerMethod.UserStarted
                         strDebugSection &= " Miner last started by................. User" & vbCrLf
-                    Case Miner.StartMethods.CGRemoteStart
+                    Case StartMinerMethod.RemoteStarted
                         strDebugSection &= " Miner last started by................. CGRemote" & vbCrLf
-                    Case Miner.StartMethods.ScheduleStart
+                    Case StartMinerMethod.ScheduleStarted
                         strDebugSection &= " Miner last started by................. Scheduled Action" & vbCrLf
                     Case Else
                         strDebugSection &= " Miner last started by................. Unknown" & vbCrLf
@@ -739,7 +737,7 @@ Partial Friend Class frmMain
             strDebugSection &= " Coins update interval................. " & FormatSeconds(Coins.RefreshInterval * 60) & vbCrLf
             strDebugSection &= " Coins custom field enabled............ " & Coins.UseCustomValue.ToString & vbCrLf
             If Coins.UseCustomValue Then
-                strDebugSection &= " Coins custom field expression......... " & Coins.CustomValueExpression.ToString & vbCrLf
+                strDebugSection &= " Coins custom field expression......... " & Coins.CustomValueExpression & vbCrLf
             End If
             If Coins.MostProfitable IsNot Nothing Then
                 strDebugSection &= " Most profitable coin.................. " & Coins.MostProfitable.LongName & " (" & Coins.MostProfitable.Profitability_Formatted & ")" & vbCrLf
@@ -761,12 +759,12 @@ Partial Friend Class frmMain
             strDebugSection &= " Donation mining frequency............. " & Monitor.DonationMiningFrequency.ToString & vbCrLf
             ' A default-date start or stop time means donation mining has never started or
             ' stopped, shown as "never".
-            If Miner.DonationMiningStartTime <> #12:00:00 AM# AndAlso Miner.DonationMiningStartTime <> #12:00:00 AM# Then
+            If Miner.DonationMiningStartTime <> Date.MinValue Then
                 strDebugSection &= " Donation mining last started.......... " & CStr(Miner.DonationMiningStartTime) & vbCrLf
             Else
                 strDebugSection &= " Donation mining last started.......... never" & vbCrLf
             End If
-            If Miner.DonationMiningStopTime <> #12:00:00 AM# AndAlso Miner.DonationMiningStopTime <> #12:00:00 AM# Then
+            If Miner.DonationMiningStopTime <> Date.MinValue Then
                 strDebugSection &= " Donation mining last stopped.......... " & CStr(Miner.DonationMiningStopTime) & vbCrLf
             Else
                 strDebugSection &= " Donation mining last stopped.......... never" & vbCrLf
@@ -786,7 +784,7 @@ Partial Friend Class frmMain
             If Monitor.LastLogEntries.Count > 0 Then
                 strLogSection = "Last " & Monitor.LastLogEntries.Count & " Log entries:" & vbCrLf
                 For intGPUindex = 0 To Monitor.LastLogEntries.Count - 1
-                    strLogSection &= Monitor.LastLogEntries.Item(intGPUindex).ToString & vbCrLf
+                    strLogSection &= Monitor.LastLogEntries.Item(intGPUindex) & vbCrLf
                 Next
             End If
 
@@ -800,7 +798,7 @@ Partial Friend Class frmMain
                 ' Section order is fixed: statistics, miner (both halves), rates, profiles, pools,
                 ' hardware, network, update time, then debug and log below the divider. The update
                 ' time uses Now at assignment rather than dtmNow.
-                txtReport.Text = strStatistics & vbCrLf & vbCrLf & strMinerSection & E2 & vbCrLf & strMinerSection2 & vbCrLf & vbCrLf & strProfilesSection & vbCrLf & vbCrLf & strPoolSection & vbCrLf & vbCrLf & strHardwareSection & vbCrLf & vbCrLf & strNetworkSection & vbCrLf & vbCrLf & "This information was last updated: " & FormatDateTime(Now, DateFormat.GeneralDate) & vbCrLf & "-----------------------------------------------------------------------------------------------------------------------" & vbCrLf & vbCrLf & strDebugSection & vbCrLf & vbCrLf & strLogSection
+                txtReport.Text = strStatistics & vbCrLf & vbCrLf & strMinerSection & strMinerCoinSection & vbCrLf & strWorkRatesSection & vbCrLf & vbCrLf & strProfilesSection & vbCrLf & vbCrLf & strPoolSection & vbCrLf & vbCrLf & strHardwareSection & vbCrLf & vbCrLf & strNetworkSection & vbCrLf & vbCrLf & "This information was last updated: " & FormatDateTime(Now, DateFormat.GeneralDate) & vbCrLf & "-----------------------------------------------------------------------------------------------------------------------" & vbCrLf & vbCrLf & strDebugSection & vbCrLf & vbCrLf & strLogSection
                 RestoreSelection(txtReport)
                 txtReport.ResumeLayout(True)
             End If

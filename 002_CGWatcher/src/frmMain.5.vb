@@ -7,12 +7,12 @@ Partial Friend Class frmMain
     ''' This starts at 0, so the legend loop below runs twice on the first call. Afterwards it is
     ''' reset to 1, so later calls run the loop once.
     ''' </summary>
-    Private ct As Integer
+    Private mvarLegendLayoutPasses As Integer
     ''' <summary>
     ''' This holds the hash method last plotted. It starts at the enum's default value, so the first
     ''' call clears the series if the current method differs.
     ''' </summary>
-    Private cv As MinerHashMethod
+    Private mvarChartHashMethod As MinerHashMethod
 
 
     Friend Sub UpdateHashrates()
@@ -138,14 +138,14 @@ Partial Friend Class frmMain
         End If
 
         ' Clear Chart On HashMethod Change
-        If Miner.HashMethod <> cv Then
+        If Miner.HashMethod <> mvarChartHashMethod Then
             strDebugProgress = "clear_old_hashmethod_points"
 
             ' The Y units switch between Mh/s and Kh/s with the hash method. Clearing the series
             ' stops points in different units from sharing one axis.
             chartHashRate.Series(0).Points.Clear()
 
-            cv = Miner.HashMethod
+            mvarChartHashMethod = Miner.HashMethod
         End If
 
         strDebugProgress = "set_chart_axis"
@@ -358,10 +358,10 @@ Partial Friend Class frmMain
 
         With chartHashRate.ChartAreas(0)
 
-            Dim objCustomLabelHash30 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash60 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash90 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash120 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp30 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp60 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp90 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp120 As DataVisualization.Charting.CustomLabel
 
             ' The secondary axis is fixed at 30–120°C, independent of the hashrate axis.
             .AxisY2.Minimum = 30
@@ -375,8 +375,8 @@ Partial Friend Class frmMain
 
             ' Clearing first stops repeated calls from stacking duplicate labels.
             .AxisY2.CustomLabels.Clear()
-            objCustomLabelHash30 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash30
+            objCustomLabelTemp30 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp30
                 ' Each label covers a five-unit range on the temperature axis.
                 .FromPosition = 30
                 .ToPosition = 35
@@ -385,42 +385,42 @@ Partial Friend Class frmMain
                 .RowIndex = 0
 
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash30)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp30)
 
-            objCustomLabelHash60 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash60
+            objCustomLabelTemp60 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp60
                 .FromPosition = 57
                 .ToPosition = 62
                 .Text = "60°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash60)
-            objCustomLabelHash90 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash90
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp60)
+            objCustomLabelTemp90 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp90
                 .FromPosition = 86
                 .ToPosition = 91
                 .Text = "90°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash90)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp90)
 
 
-            objCustomLabelHash120 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash120
+            objCustomLabelTemp120 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp120
                 .FromPosition = 115
                 .ToPosition = 120
                 .Text = "120°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash120)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp120)
 
         End With
 
         strDebugProgress = "set_legend"
-        Do While ct < 2
+        Do While mvarLegendLayoutPasses < 2
             If chartHashRate.Series.Count = 0 Then
                 chartHashRate.ChartAreas(0).Position.Width = 78
             Else
@@ -451,9 +451,9 @@ Partial Friend Class frmMain
                 Case Else
                     chartHashRate.Legends(0).Position.Y = 2
             End Select
-            ct += 1
+            mvarLegendLayoutPasses += 1
         Loop
-        ct = 1
+        mvarLegendLayoutPasses = 1
 
         Exit Sub
 
@@ -532,10 +532,10 @@ ErrorHandler:
         End Select
 
         With chartHashRate.ChartAreas(0)
-            Dim objCustomLabelHash30 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash60 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash90 As DataVisualization.Charting.CustomLabel
-            Dim objCustomLabelHash120 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp30 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp60 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp90 As DataVisualization.Charting.CustomLabel
+            Dim objCustomLabelTemp120 As DataVisualization.Charting.CustomLabel
 
             .AxisY2.Minimum = 30
             .AxisY2.Maximum = 120
@@ -545,8 +545,8 @@ ErrorHandler:
             .AxisY2.Title = "" 'Temperature
 
             .AxisY2.CustomLabels.Clear()
-            objCustomLabelHash30 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash30
+            objCustomLabelTemp30 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp30
                 .FromPosition = 30
                 .ToPosition = 35
                 .Text = "30°C"
@@ -554,37 +554,37 @@ ErrorHandler:
                 .RowIndex = 0
 
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash30)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp30)
 
-            objCustomLabelHash60 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash60
+            objCustomLabelTemp60 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp60
                 .FromPosition = 57
                 .ToPosition = 62
                 .Text = "60°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash60)
-            objCustomLabelHash90 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash90
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp60)
+            objCustomLabelTemp90 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp90
                 .FromPosition = 86
                 .ToPosition = 91
                 .Text = "90°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash90)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp90)
 
 
-            objCustomLabelHash120 = New DataVisualization.Charting.CustomLabel()
-            With objCustomLabelHash120
+            objCustomLabelTemp120 = New DataVisualization.Charting.CustomLabel()
+            With objCustomLabelTemp120
                 .FromPosition = 115
                 .ToPosition = 120
                 .Text = "120°C"
 
                 .RowIndex = 0
             End With
-            .AxisY2.CustomLabels.Add(objCustomLabelHash120)
+            .AxisY2.CustomLabels.Add(objCustomLabelTemp120)
 
         End With
     End Sub

@@ -7,8 +7,6 @@ Imports System.Net.Sockets
 Imports System.Security.Cryptography
 Imports System.Threading
 Imports System.Windows.Forms.DataVisualization.Charting
-Imports OpenHardwareMonitor.Hardware
-Imports AMS.Profile
 
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
@@ -19,7 +17,6 @@ Partial Friend Class frmMain
     ''' </summary>
     Friend Sub ShowGPU(ByVal GPUIndex As Integer)
 
-        Dim blnLimitedAPIaccess As Boolean = False
         Dim blnMiningActive As Boolean = False
 
         ' slight optimization
@@ -432,11 +429,7 @@ Partial Friend Class frmMain
                     ' The power tune box is enabled only for AMD. For other chipsets it is
                     ' disabled and keeps whatever text it last had.
                     If .ChipSet = classGPU.GPUChipset.AMD Then
-                        If .PowerTune > 0 Then
-                            txtGPUpowertune.Text = .PowerTune.ToString
-                        Else
-                            txtGPUpowertune.Text = .PowerTune.ToString
-                        End If
+                        txtGPUpowertune.Text = .PowerTune.ToString
                         txtGPUpowertune.Enabled = True
                         lblGPUpowertune.Enabled = True
 
@@ -468,7 +461,7 @@ Partial Friend Class frmMain
                     Else
                         txtGPUactivity.Text = .Activity.ToString
                         lblGPUActivityPercent.Text = "0%"
-                        ' A negative reading is shown raw at 444, then stored back as 0. Zero and
+                        ' A negative reading is shown raw in txtGPUactivity, then stored back as 0. Zero and
                         ' negative readings both leave the bar at 0.
                         If .Activity < 0 Then .Activity = 0
                         pbGPUActivity.Value = 0

@@ -25,11 +25,11 @@ Partial Friend Class frmMain
     ''' </summary>
     Private mvarSelections As New Dictionary(Of TextBoxBase, Integer())
 
+    Private Const SCHEDULE_ROW_HEIGHT As Integer = 20
     ''' <summary>
     ''' The schedule table rows: the ID of the action in each row, and the row's "next run" and
     ''' "state" labels.
     ''' </summary>
-    Private Const SCHEDULE_ROW_HEIGHT As Integer = 20
     Private mvarScheduleRowIDs As New List(Of Integer)
     Private mvarScheduleRowLabels As New List(Of Label())
 
