@@ -1,5 +1,5 @@
 ''' <summary>
-''' Start methods after which CheckScheduledActions (classMonitor.6.vb) re-applies persisted
+''' Start methods after which CheckScheduledActions (classMonitor.ScheduledActions.vb) re-applies persisted
 ''' scheduled actions. Miner.StartMethod holds StartMinerMethod values and the two are compared as
 ''' numbers, so each value here is the StartMinerMethod number it stands for: Automatic is a start
 ''' by the monitor, Minimized one by the user from CGWatcher, Scheduled one by a scheduled action.

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 
 ''' <summary>
 ''' The monitor's settings and state. The settings are filled by LoadSettingsFromINIFile
-''' (Form.Main.vb) from the [Monitor] and [DonationMining] sections; the checks that use them are
+''' (frmMain.Settings.vb) from the [Monitor] and [DonationMining] sections; the checks that use them are
 ''' in the other classMonitor files. Once WriteChangesToLog is set (after loading), every setting
 ''' that changes value is logged.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports IniParser.Model
 
 ''' <summary>
 ''' One scheduled action, read from a section of schedule.ini. The monitor's
-''' CheckScheduledActions (classMonitor.6.vb) decides when it is due and calls RunAction; the
+''' CheckScheduledActions (classMonitor.ScheduledActions.vb) decides when it is due and calls RunAction; the
 ''' action's settings are read-only here, the run state (IsActive, Failed, counts and times) is
 ''' kept in memory only. An action that changes something (a profile, a pool, GPU values, a
 ''' stopped miner) remembers what it replaced, and its stop action puts that back.

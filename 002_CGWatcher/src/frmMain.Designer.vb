@@ -976,13 +976,13 @@ Partial Class frmMain
         Me.txtStats_Accepted.TabStop = False
         Me.txtStats_Accepted.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.TTip.SetToolTip(Me.txtStats_Accepted, resources.GetString("txtStats_Accepted.ToolTip"))
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
-        InitializeComponentPart5()
-        InitializeComponentPart6()
-        InitializeComponentPart7()
-        InitializeComponentPart8()
+        InitializeStatusMonitorTabs()
+        InitializeMonitorDeviceTabs()
+        InitializeDevicePoolRemoteTabs()
+        InitializeScheduleSettingsTabs()
+        InitializeSettingsPages()
+        InitializeAboutDeviceDetail()
+        InitializeFormLayout()
     End Sub
 
 End Class
