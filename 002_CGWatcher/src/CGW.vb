@@ -47,7 +47,7 @@ Module CGW
     ''' False ends the process at start-up (LoadCGWatcher).
     ''' </summary>
     Friend Function IsValid() As Boolean
-        ' The code names no check here (no key, licence, expiry or integrity data exists), so it is always valid.
+        ' There is no key, licence, expiry or integrity data to check, so it is always valid.
         Return True
     End Function
 
@@ -77,7 +77,7 @@ Module CGW
     ''' CGWATCHER_STARTUP_METHOD): UseRegistry writes the Run-key value "CGWatcher" = quoted
     ''' executable path, UseStartupFolder writes a CGWatcher.cmd launcher into the Startup folder.
     ''' AUTORUN_ALL_USERS picks the local machine key / common Startup folder instead of the current
-    ''' user's. The second argument (0 at the only call) has no meaning in the code and is not used.
+    ''' user's. The second argument is not used.
     ''' </summary>
     Friend Sub WindowsAutoRun(ByVal enable As Boolean, ByVal reserved As Integer)
         ClearAutoRunEntries(False, False, False)

@@ -63,15 +63,14 @@ Friend Class ConnectionInfo
 
         Try
             _Client = _Listener.EndAcceptTcpClient(result)
-            If _Client Is Nothing OrElse Not _Client.Connected Then
-            Else
+            If _Client IsNot Nothing AndAlso _Client.Connected Then
                 _Stream = _Client.GetStream
             End If
 
         Catch ex
-            exMsg = ex.Message.ToString
-            If Not (ex.InnerException Is Nothing) Then
-                exMsg &= " (" & ex.InnerException.Message.ToString & ")"
+            exMsg = ex.Message
+            If ex.InnerException IsNot Nothing Then
+                exMsg &= " (" & ex.InnerException.Message & ")"
             End If
             MinerModule.Log("[D] Remote.AcceptClient Exception: " & exMsg)
         End Try
@@ -84,9 +83,9 @@ Friend Class ConnectionInfo
         Try
             _Stream.BeginRead(_Buffer, 0, _Buffer.Length, AddressOf DoReadData, Me)
         Catch ex
-            sEx = ex.Message.ToString
-            If Not (ex.InnerException Is Nothing) Then
-                sEx &= " (" & ex.InnerException.Message.ToString & ")"
+            sEx = ex.Message
+            If ex.InnerException IsNot Nothing Then
+                sEx &= " (" & ex.InnerException.Message & ")"
             End If
             MinerModule.Log("[D] Remote.AwaitData Exception: " & sEx)
         End Try
@@ -116,9 +115,9 @@ Friend Class ConnectionInfo
             Next
             If info._LastReadLength > 0 Then info.AwaitData()
         Catch ex
-            sEx = ex.Message.ToString
-            If Not (ex.InnerException Is Nothing) Then
-                sEx &= " (" & ex.InnerException.Message.ToString & ")"
+            sEx = ex.Message
+            If ex.InnerException IsNot Nothing Then
+                sEx &= " (" & ex.InnerException.Message & ")"
             End If
             MinerModule.Log("[D] Remote.ReadData Exception: " & sEx)
             info._LastReadLength = -1
@@ -140,9 +139,9 @@ Friend Class ConnectionInfo
             Try
                 Me.Stream.Write(msg, 0, msg.Length)
             Catch ex
-                sEx = ex.Message.ToString
-                If Not (ex.InnerException Is Nothing) Then
-                    sEx &= " (" & ex.InnerException.Message.ToString & ")"
+                sEx = ex.Message
+                If ex.InnerException IsNot Nothing Then
+                    sEx &= " (" & ex.InnerException.Message & ")"
                 End If
                 MinerModule.Log("[D] Remote.SendMessage Exception: " & sEx & ". The connection may be closed.")
             End Try

@@ -24,34 +24,34 @@ Friend Module GlobalEvents
 
         Try
             While i < Schedule.Count
-                Dim s As classSchedule = Schedule(i)
+                Dim action As classSchedule = Schedule(i)
                 Dim blnRemoved As Boolean = False
 
-                If s.Enabled AndAlso s.Frequency = ScheduleFrequency.WhenEventOccurs AndAlso s.TriggerEvent = EventType Then
-                    Dim strAction As String = s(ScheduledActionTriggerReason.ActionTriggered)
-                    If s.Failed Then
-                        Log("Scheduler: skipping {" & strAction & "} on event " & EventType.ToString & " because it has failed " & s.ConsecutiveFailCount & " consecutive times.")
+                If action.Enabled AndAlso action.Frequency = ScheduleFrequency.WhenEventOccurs AndAlso action.TriggerEvent = EventType Then
+                    Dim strAction As String = action(ScheduledActionTriggerReason.ActionTriggered)
+                    If action.Failed Then
+                        Log("Scheduler: skipping {" & strAction & "} on event " & EventType.ToString & " because it has failed " & action.ConsecutiveFailCount & " consecutive times.")
                     Else
                         blnRan = True
                         CGW.formMainInstance.ShowAlert("Scheduler preparing to run scheduled action" & vbNewLine & "{" & strAction & "}" & vbNewLine & "on event " & EventType.ToString & " (" & EventData & ")", 5, AlertTypes.ScheduleAlert)
-                        Select Case s.RunAction(False, False, EventType, EventData)
+                        Select Case action.RunAction(False, False, EventType, EventData)
                             Case Scheduler.SchedulerActionResult.Success
-                                s.ConsecutiveFailCount = 0
-                                s.Failed = False
+                                action.ConsecutiveFailCount = 0
+                                action.Failed = False
                                 Log("Scheduler: run {" & strAction & "} scheduled action success!")
-                                If s.RunOnce Then blnRemoved = Schedule.RemoveByID(s.ID)
+                                If action.RunOnce Then blnRemoved = Schedule.RemoveByID(action.ID)
                             Case Scheduler.SchedulerActionResult.Ignored
-                                s.ConsecutiveFailCount = 0
-                                s.Failed = False
+                                action.ConsecutiveFailCount = 0
+                                action.Failed = False
                             Case Scheduler.SchedulerActionResult.Aborted
                                 Log("[D] Scheduler says mission aborted.")
                                 Exit While
                             Case Else
-                                s.ConsecutiveFailCount += 1
+                                action.ConsecutiveFailCount += 1
                                 CGW.formMainInstance.ShowAlert("Unable to perform scheduled action" & vbNewLine & "{" & strAction & "}" & vbNewLine & "See log for more information", 10, AlertTypes.BadAlert)
-                                If Monitor.ScheduledActionFailThreshold > 0 AndAlso s.ConsecutiveFailCount >= Monitor.ScheduledActionFailThreshold Then
-                                    s.Failed = True
-                                    Log("Scheduler: scheduled action {" & strAction & "} temporarily disabled after failing " & s.ConsecutiveFailCount & " consecutive times.")
+                                If Monitor.ScheduledActionFailThreshold > 0 AndAlso action.ConsecutiveFailCount >= Monitor.ScheduledActionFailThreshold Then
+                                    action.Failed = True
+                                    Log("Scheduler: scheduled action {" & strAction & "} temporarily disabled after failing " & action.ConsecutiveFailCount & " consecutive times.")
                                 End If
                         End Select
                     End If

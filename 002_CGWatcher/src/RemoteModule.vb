@@ -13,14 +13,12 @@ Module RemoteModule
     Friend Function ProcessRemoteMessage(ByVal sRemoteMessage As String, ByRef info As ConnectionInfo) As String
         Dim MsgTokens As String()
         Dim valuepair As String()
-        Dim sKey As String = ""
         Dim sValue As String = ""
         Dim sName As String
         Dim i As Integer
         Dim sCmd As String = ""
         Dim sPK As String = ""
         Dim sData As String = ""
-        Dim sDebug As String = ""
         Dim ex As Exception
         Dim sEx As String
 
@@ -37,7 +35,7 @@ Module RemoteModule
                 ' Only the text before the first "=" and the text up to the second "=" are used.
                 ' For example, "D=x=y" gives the data "x". A token with no "=" gets an empty
                 ' value.
-                valuepair = Split(MsgTokens(i).ToString, "=")
+                valuepair = Split(MsgTokens(i), "=")
                 sName = valuepair(0)
                 If valuepair.GetUpperBound(0) >= 1 Then
                     sValue = valuepair(1)
@@ -61,7 +59,7 @@ Module RemoteModule
 
             ' The passkey must match exactly, with case and spacing included.
             If Not sPK = CGAPI.REMOTE_PASSKEY Then
-                info.SendMessage("K=" & sPK & "|M=INVALIDPASSKEY|D=Invalid PassKey, access denied.")
+                info.SendMessage("K=" & sPK & "|M=" & CGAPI.INVALID_PASSKEY & "|D=Invalid PassKey, access denied.")
                 Return "Invalid PassKey, access denied."
             End If
 
@@ -70,9 +68,9 @@ Module RemoteModule
             End Select
             Return "Got it."
         Catch ex
-            sEx = ex.Message.ToString
-            If Not (ex.InnerException Is Nothing) Then
-                sEx &= " (" & ex.InnerException.Message.ToString & ")"
+            sEx = ex.Message
+            If ex.InnerException IsNot Nothing Then
+                sEx &= " (" & ex.InnerException.Message & ")"
             End If
             MinerModule.Log("[D] ProcessRemoteMessage Exception: " & sEx)
             Return "EXCEPTION: " & sEx

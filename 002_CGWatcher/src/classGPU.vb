@@ -20,16 +20,6 @@ Friend Class classGPU
     End Enum
 
     ''' <summary>
-    ''' Older names of the chipsets, still used by the overheat check. The comparisons with ChipSet
-    ''' are numeric, so each value must equal its GPUChipset counterpart.
-    ''' </summary>
-    Friend Enum ChipSets
-        Unknown = GPUChipset.Unknown
-        ATI = GPUChipset.AMD
-        NV = GPUChipset.Nvidia
-    End Enum
-
-    ''' <summary>
     ''' None: no temperature is known, so nothing protects the card. MinerManagement: the miner
     ''' reads the temperature of a card that hardware detection did not identify, and applies its
     ''' own temp-target/temp-cutoff. CGWatcher: an identified AMD or Nvidia card with a temperature,

@@ -76,28 +76,28 @@ Class classGPUcollection
         End Get
     End Property
 
-    Friend ReadOnly Property ItemByBusID(ByVal index As Integer) As classGPU
+    Friend ReadOnly Property ItemByBusID(ByVal busNumber As Integer) As classGPU
         Get
             For i As Integer = 0 To Count - 1
-                If Item(i).BusNumber = index Then Return Item(i)
+                If Item(i).BusNumber = busNumber Then Return Item(i)
             Next
             Return Nothing
         End Get
     End Property
 
-    Friend ReadOnly Property ItemByDeviceID(ByVal index As Integer) As classGPU
+    Friend ReadOnly Property ItemByDeviceID(ByVal deviceNumber As Integer) As classGPU
         Get
             For i As Integer = 0 To Count - 1
-                If Item(i).DeviceNumber = index Then Return Item(i)
+                If Item(i).DeviceNumber = deviceNumber Then Return Item(i)
             Next
             Return Nothing
         End Get
     End Property
 
-    Friend ReadOnly Property ItemByID(ByVal index As Integer) As classGPU
+    Friend ReadOnly Property ItemByID(ByVal id As Integer) As classGPU
         Get
             For i As Integer = 0 To Count - 1
-                If Item(i).ID = index Then Return Item(i)
+                If Item(i).ID = id Then Return Item(i)
             Next
             Return Nothing
         End Get
@@ -217,11 +217,11 @@ Class classGPUcollection
 
     End Function
 
-    Friend Function DeviceIDExists(ByVal Index As Integer) As Boolean
+    Friend Function DeviceIDExists(ByVal DeviceNumber As Integer) As Boolean
         Dim Name As String
 
         Try
-            Name = Me.ItemByDeviceID(Index).Model()
+            Name = Me.ItemByDeviceID(DeviceNumber).Model()
             Return True
         Catch ex As Exception
             Return False
@@ -229,11 +229,11 @@ Class classGPUcollection
 
     End Function
 
-    Friend Function BusIDExists(ByVal Index As Integer) As Boolean
+    Friend Function BusIDExists(ByVal BusNumber As Integer) As Boolean
         Dim Name As String
 
         Try
-            Name = Me.ItemByBusID(Index).Model()
+            Name = Me.ItemByBusID(BusNumber).Model()
             Return True
         Catch ex As Exception
             Return False
@@ -241,11 +241,11 @@ Class classGPUcollection
 
     End Function
 
-    Friend Function IDExists(ByVal Index As Integer) As Boolean
+    Friend Function IDExists(ByVal ID As Integer) As Boolean
         Dim Name As String
 
         Try
-            Name = Me.ItemByID(Index).Model()
+            Name = Me.ItemByID(ID).Model()
             Return True
         Catch ex As Exception
             Return False

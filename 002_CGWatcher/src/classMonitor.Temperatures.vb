@@ -58,13 +58,13 @@ Partial Class classMonitor
                 TempOK = False
 
                 Select Case Gpu.ChipSet
-                    Case classGPU.ChipSets.ATI
+                    Case classGPU.GPUChipset.AMD
                         TempOK = True
 
-                    Case classGPU.ChipSets.NV
+                    Case classGPU.GPUChipset.Nvidia
                         TempOK = True
 
-                    Case classGPU.ChipSets.Unknown
+                    Case classGPU.GPUChipset.Unknown
                         TempOK = True
 
                         ' Only Unknown-chipset GPUs reach this check. Under MinerManagement the

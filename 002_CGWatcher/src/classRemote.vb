@@ -112,8 +112,7 @@ Friend Class classRemote
 
                 ' Read and close
                 For Each info As ConnectionInfo In mvarConnections.ToArray
-                    Dim blnClosed As Boolean = LooksClosed(info)
-                    If blnClosed Then
+                    If LooksClosed(info) Then
                         closedPasses(info) += 1
                     Else
                         closedPasses(info) = 0

@@ -1,4 +1,3 @@
-Imports CGWatcher
 Namespace Global.NATUPNPLib
 ''' <summary>
 ''' The GUID names the COM interface, so it must stay unchanged or the cast from the COM object
