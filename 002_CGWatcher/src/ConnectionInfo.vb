@@ -68,10 +68,7 @@ Friend Class ConnectionInfo
             End If
 
         Catch ex
-            exMsg = ex.Message
-            If ex.InnerException IsNot Nothing Then
-                exMsg &= " (" & ex.InnerException.Message & ")"
-            End If
+            exMsg = GetExceptionText(ex)
             MinerModule.Log("[D] Remote.AcceptClient Exception: " & exMsg)
         End Try
 
@@ -83,10 +80,7 @@ Friend Class ConnectionInfo
         Try
             _Stream.BeginRead(_Buffer, 0, _Buffer.Length, AddressOf DoReadData, Me)
         Catch ex
-            sEx = ex.Message
-            If ex.InnerException IsNot Nothing Then
-                sEx &= " (" & ex.InnerException.Message & ")"
-            End If
+            sEx = GetExceptionText(ex)
             MinerModule.Log("[D] Remote.AwaitData Exception: " & sEx)
         End Try
 
@@ -115,10 +109,7 @@ Friend Class ConnectionInfo
             Next
             If info._LastReadLength > 0 Then info.AwaitData()
         Catch ex
-            sEx = ex.Message
-            If ex.InnerException IsNot Nothing Then
-                sEx &= " (" & ex.InnerException.Message & ")"
-            End If
+            sEx = GetExceptionText(ex)
             MinerModule.Log("[D] Remote.ReadData Exception: " & sEx)
             info._LastReadLength = -1
         End Try
@@ -139,10 +130,7 @@ Friend Class ConnectionInfo
             Try
                 Me.Stream.Write(msg, 0, msg.Length)
             Catch ex
-                sEx = ex.Message
-                If ex.InnerException IsNot Nothing Then
-                    sEx &= " (" & ex.InnerException.Message & ")"
-                End If
+                sEx = GetExceptionText(ex)
                 MinerModule.Log("[D] Remote.SendMessage Exception: " & sEx & ". The connection may be closed.")
             End Try
         End If

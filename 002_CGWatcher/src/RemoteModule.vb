@@ -68,10 +68,7 @@ Module RemoteModule
             End Select
             Return "Got it."
         Catch ex
-            sEx = ex.Message
-            If ex.InnerException IsNot Nothing Then
-                sEx &= " (" & ex.InnerException.Message & ")"
-            End If
+            sEx = GetExceptionText(ex)
             MinerModule.Log("[D] ProcessRemoteMessage Exception: " & sEx)
             Return "EXCEPTION: " & sEx
         End Try

@@ -490,7 +490,7 @@ Partial Friend Class classMiner
                 Log("[D] Waiting for " & Name & " to initialize API. Process " & ProcessID & " alive=" & IsProcessAlive(ProcessID) & ", minerid=" & myMiner.Id & IIf(batCmd, ", " & Extension & " id=" & BatchProcessID, "") & ".")
                 Wait(1)
 
-                ' secondsWaited counts seconds waited. It drives the threshold, the timeout and the
+                ' secondsWaited drives the threshold, the timeout and the
                 ' ten-second log throttle below.
                 secondsWaited = 1 'Starting at 1 second, after Wait(1)
 
